@@ -1,0 +1,402 @@
+''' <summary>
+''' Imports one exacta odds record per Add call. It writes one head row per race and one row per
+''' combination, and checks each against its stored makeDate before it inserts or deletes and
+''' re-inserts.
+''' </summary>
+Class clsImportO4
+	Private con As IDbConnection
+	Private dr As IDataReader
+	''' <summary>
+	''' count lives on the instance and is not reset per call, so the DoEvents rhythm runs across
+	''' records rather than restarting for each race.
+	''' </summary>
+	Private count As Integer = 0
+	''' <summary>
+	''' These commands are Shared, so every new instance replaces all seven for every instance and
+	''' binds them to the newest connection.
+	''' </summary>
+	Public Shared cmd1, cmd2, cmd3, cmd4, cmd5, cmd6, cmd7 As IDbCommand
+	Public Sub New(ByRef cn As IDbConnection)
+		con = cn
+		'実行時に生成するコマンドをnewしておく
+		cmd1 = con.CreateCommand
+		cmd2 = con.CreateCommand
+		cmd3 = con.CreateCommand
+		cmd4 = con.CreateCommand
+		cmd5 = con.CreateCommand
+		cmd6 = con.CreateCommand
+		cmd7 = con.CreateCommand
+
+		'Create時に生成するコマンドをCommandTextセットしておく
+		cmd1.CommandText = clsSql.getKubunSql("ODDS_UMATAN_HEAD")		'区分データのレコード数を取得
+		cmd2.CommandText = sql.selectODDS_UMATAN_HEAD           	'存在チェック、makeDate取得
+		cmd3.CommandText = sql.selectODDS_UMATAN                	'存在チェック、makeDate取得
+		cmd4.CommandText = sql.insertODDS_UMATAN_HEAD				'実績レコード　insert
+		cmd5.CommandText = sql.insertODDS_UMATAN    				'確定成績　insert
+		cmd6.CommandText = sql.deleteODDS_UMATAN_HEAD				'実績レコード　delete
+		cmd7.CommandText = sql.deleteODDS_UMATAN    				'確定成績　delete
+
+	End Sub
+
+	'-------------------------------------------------------------------------------
+	'   Add()
+	'機能：バッファ内のレコードが持つデータをもとにテーブルにInsert/Updateする
+	'引数：バッファ
+	'戻値：登録処理をした場合は登録件数/しなかった場合は0
+	'-------------------------------------------------------------------------------
+	Public Function Add(ByRef bBuff() As Byte) As Integer
+
+		Dim info As JVLink_Stluct.JV_O4
+		Dim Kinfo As New JVLink_Stluct.KUBUN_HEAD
+		Dim i As Integer
+
+		'区分の情報は先に取り出してアップデートが必要であれば残りをセットする
+		Kinfo.SetData(bBuff)
+
+		'区分情報からアップデート必要かチェック
+		If CheckUpdateNeed(Kinfo) = False Then Return 0
+
+		' The full record is parsed only after the race passes CheckUpdateNeed, so a skipped
+		' record costs only the header parse.
+		info = New JVLink_Stluct.JV_O4
+		info.SetData(bBuff)
+
+		'馬単のheadはParent(親)(レースに１つ) 馬単のbodyは、Child(子)として登録する
+		For i = 0 To info.childInfo.Length - 1
+			' Each combination is still checked against its own stored makeDate, so a child row
+			' can be kept even when the race as a whole passed the check.
+			AddChild(info.childInfo(i))
+
+			count += 1
+			' This yields to the message loop once every 101 children (count 1 to 101, then back
+			' to 0). Event handlers that run here can call back into this object before the loop
+			' ends.
+			If count > 100 Then
+				Application.DoEvents()
+				count = 0
+			End If
+		Next
+		' The head is written after all children. The returned total counts every child in the
+		' buffer, including those skipped as older.
+		AddParent(info.parentInfo)
+		'読み込みしたbodyの数　＋　headでADD()とする
+		Return 1 + info.childInfo.Length
+
+	End Function
+
+	''' <summary>
+	''' Returns True when the head row was inserted or replaced, and False when the stored row has a
+	''' later makeDate.
+	''' </summary>
+	Public Function AddParent(ByRef info As JVLink_Stluct.ODDS_UMATAN_HEAD) As Boolean
+
+		Dim ret As Boolean = False
+		Dim per As Integer
+
+		per = CheckExistParent(info)
+
+		'決定なし(新規)
+		If per = 0 Then
+			InsertDBParent(info)
+			ret = True
+
+			'決定あり（最新）によりアップデート
+		ElseIf per = 1 Then
+			UpdateDBParent(info)
+			ret = True
+
+			'決定あり（データが古い)によりアップデート無し
+		Else
+			ret = False
+		End If
+
+		Return ret
+
+	End Function
+
+	''' <summary>
+	''' Returns True when the combination row was inserted or replaced, and False when the stored
+	''' row has a later makeDate.
+	''' </summary>
+	Public Function AddChild(ByRef info As JVLink_Stluct.ODDS_UMATAN) As Boolean
+
+		Dim ret As Boolean = False
+		Dim per As Integer
+
+		per = CheckExistChild(info)
+
+		'決定なし(新規)
+		If per = 0 Then
+			InsertDBChild(info)
+			ret = True
+
+			'決定あり（最新）によりアップデート
+		ElseIf per = 1 Then
+			UpdateDBChild(info)
+			ret = True
+
+			'決定あり（データが古い)によりアップデート無し
+		Else
+			ret = False
+		End If
+
+		Return ret
+
+	End Function
+
+	''' <summary>
+	''' True when no head row exists for the race, or the incoming makeDate is later. On an equal
+	''' makeDate it is True when dataKubun is "1" or differs from the stored one.
+	''' </summary>
+	Private Function CheckUpdateNeed(ByRef info As JVLink_Stluct.KUBUN_HEAD) As Boolean
+
+		Dim datakubun As String
+		Dim makeDate As String
+		Dim ret As Boolean
+		cmd1.Parameters.Clear()
+
+		' The race key reuses head parameter names 3 to 8, the same ones SetInfoParentKey sets, so
+		' the kubun query must name exactly these.
+		cmd1.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(3), info.year, 4))
+		cmd1.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(4), info.monthDay, 4))
+		cmd1.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(5), info.jyoCD, 2))
+		cmd1.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(6), info.kaiji, 2))
+		cmd1.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(7), info.nichiji, 2))
+		cmd1.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(8), info.raceNum, 2))
+
+		' Only the first row is read. Column 0 must be the data kubun and column 1 the makeDate.
+		dr = cmd1.ExecuteReader()
+		If dr.Read = True Then
+			datakubun = dr.Item(0).ToString
+			' makeDate is compared as text, so the order follows time only when both values have
+			' the same width; for example "9" sorts after "10".
+			makeDate = dr.Item(1).ToString
+			'既存データのmakedateより大きい場合はアップデート対象
+			If info.makeDate > makeDate Then
+				ret = True
+				'既存データのmakedateが等しい場合は、datakubun'1'(速報)ならアップデート対象
+			ElseIf info.makeDate = makeDate Then
+				If info.dataKubun = "1" Then
+					ret = True
+				ElseIf info.dataKubun = datakubun Then
+					'すでに保持しているdatakubunと一緒ならアップデート対象にしない
+					ret = False
+				Else
+					ret = True
+				End If
+				'既存データのmakedateより小さい場合はアップデート対象外
+			Else
+				ret = False
+			End If
+
+		Else
+			ret = True
+		End If
+
+		' Closed before returning so the connection is free for the commands that run next.
+		dr.Close()
+		Return ret
+
+	End Function
+
+	'---------------------------------------------------------
+	'機能：Keyに該当する馬単のHeadデータテーブルの登録データの
+	'機能：makedateよりinfo内のmakedateが新しいかどうかをチェックする
+	'引数：馬単のHead構造体
+	'返値：0 入ってない　1 より新しい 2 より古い
+	'---------------------------------------------------------
+	Private Function CheckExistParent(ByRef info As JVLink_Stluct.ODDS_UMATAN_HEAD) As Integer
+
+		Dim tmp As String      '登録データにあるmakedate
+		Dim makeDate As Object
+		cmd2.Parameters.Clear()
+		SetInfoParentKey(cmd2, info)
+
+		makeDate = cmd2.ExecuteScalar()
+
+		' ExecuteScalar gives Nothing when no row matches and DBNull when the column is null; both
+		' count as not stored.
+		If System.DBNull.Value.Equals(makeDate) Or makeDate = Nothing Then
+			Return 0
+		Else
+			tmp = CType(makeDate, String)
+
+			' An equal makeDate gives 1, so a resent record with the same makeDate replaces the
+			' stored row.
+			If tmp <= info.makeDate Then
+				Return 1
+			Else
+				Return 2
+			End If
+		End If
+
+	End Function
+
+	'---------------------------------------------------------
+	'機能：Keyに該当する馬単のChildデータテーブルの登録データの
+	'機能：makedateよりinfo内のmakedateが新しいかどうかをチェックする
+	'引数：馬単のChild構造体
+	'返値：0 入ってない　1 より新しい 2 より古い
+	'---------------------------------------------------------
+	Private Function CheckExistChild(ByRef info As JVLink_Stluct.ODDS_UMATAN) As Integer
+		Dim tmp As String      '登録データにあるmakedate
+		Dim makeDate As Object
+
+		cmd3.Parameters.Clear()
+		SetInfoChildKey(cmd3, info)
+
+		makeDate = cmd3.ExecuteScalar()
+
+		If System.DBNull.Value.Equals(makeDate) Or makeDate = Nothing Then
+			Return 0
+		Else
+			tmp = CType(makeDate, String)
+
+			If tmp <= info.makeDate Then
+				Return 1
+			Else
+				Return 2
+			End If
+		End If
+
+	End Function
+	''' <summary>
+	''' Callers learn of failure only through the exception; anything other than exactly one
+	''' affected row throws.
+	''' </summary>
+	Public Function InsertDBParent(ByRef info As JVLink_Stluct.ODDS_UMATAN_HEAD) As Boolean
+
+		Dim cnt As Integer
+		cmd4.Parameters.Clear()
+		SetInfoParent(cmd4, info)
+		cnt = cmd4.ExecuteNonQuery()
+
+		If cnt <> 1 Then
+			Throw New EveryDbException("ODDS_UMATAN_HEADデータのInsertに失敗しました。")
+		End If
+
+	End Function
+
+	Public Function InsertDBChild(ByRef info As JVLink_Stluct.ODDS_UMATAN) As Boolean
+
+		Dim cnt As Integer
+		cmd5.Parameters.Clear()
+		SetInfoChild(cmd5, info)
+
+		cnt = cmd5.ExecuteNonQuery()
+
+		If cnt <> 1 Then
+			Throw New EveryDbException("ODDS_UMATANデータのInsertに失敗しました。")
+		End If
+
+	End Function
+
+	''' <summary>
+	''' An update is a delete by key followed by an insert. If zero rows or more than one row are
+	''' deleted, it throws before the insert.
+	''' </summary>
+	Public Function UpdateDBParent(ByRef info As JVLink_Stluct.ODDS_UMATAN_HEAD) As Boolean
+
+		Dim cnt As Integer
+		cmd6.Parameters.Clear()
+		'キーが一致する行を削除し
+		SetInfoParentKey(cmd6, info)
+		cnt = cmd6.ExecuteNonQuery()
+
+		If cnt <> 1 Then
+			Throw New EveryDbException("ODDS_UMATAN_HEADデータの削除に失敗しました。")
+		End If
+		'データを登録する
+		InsertDBParent(info)
+
+	End Function
+
+	Public Function UpdateDBChild(ByRef info As JVLink_Stluct.ODDS_UMATAN) As Boolean
+
+		Dim cnt As Integer
+		cmd7.Parameters.Clear()
+		'キーが一致する行を削除し
+		SetInfoChildKey(cmd7, info)
+		cnt = cmd7.ExecuteNonQuery()
+
+		If cnt <> 1 Then
+			Throw New EveryDbException("ODDS_UMATANデータの削除に失敗しました。")
+		End If
+		'データを登録する
+		InsertDBChild(info)
+
+	End Function
+	''' <summary>
+	''' Parameters are added in index order 0 to 13, matching sql.paramODDS_UMATAN_HEAD; the last
+	''' argument is the field width.
+	''' </summary>
+	Public Sub SetInfoParent(ByRef cmd As IDbCommand, ByRef info As JVLink_Stluct.ODDS_UMATAN_HEAD)
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(0), info.recordSpec, 2))               'レコード種別ID
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(1), info.dataKubun, 1))                 'データ区分
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(2), info.makeDate, 8))                  'データ作成日時
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(3), info.year, 4))                      '開催年
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(4), info.monthDay, 4))                  '開催月日
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(5), info.jyoCD, 2))              '競馬場コード
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(6), info.kaiji, 2))              '回次
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(7), info.nichiji, 2))              '日次
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(8), info.raceNum, 2))              '競走番号
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(9), info.happyoTime, 8))        '発表時間
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(10), info.torokuTosu, 2))           '登録頭数
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(11), info.syussoTosu, 2))           '出走頭数
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(12), info.umatanFlag, 1))     '馬単発売フラグ
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(13), info.totalHyosuUmatan, 11))               '馬単票数合計
+	End Sub
+	''' <summary>
+	''' Each combination row stores its own makeDate at index 0, which CheckExistChild compares
+	''' against.
+	''' </summary>
+	Public Sub SetInfoChild(ByRef cmd As IDbCommand, ByRef info As JVLink_Stluct.ODDS_UMATAN)
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(0), info.makeDate, 8))                  'データ作成日時
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(1), info.year, 4))                      '開催年
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(2), info.monthDay, 4))                  '開催月日
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(3), info.jyoCD, 2))              '競馬場コード
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(4), info.kaiji, 2))              '回次
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(5), info.nichiji, 2))              '日次
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(6), info.raceNum, 2))              '競走番号
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(7), info.kumi, 4))           '組番
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(8), info.odds, 6))           'オッズ
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(9), info.ninki, 3))           '人気順
+
+	End Sub
+
+	'---------------------------------------------------------
+	'機能：オッズ情報の代表キーを持ち合わせた構造体を元に
+	'機能：    select/update/deleteなどのカラムに対するパラメータ構造体を作る
+	'引数：コマンドオブジェクト/オッズ情報構造体
+	'返値：セットしたコマンドオブジェクト
+	'---------------------------------------------------------
+	Public Sub SetInfoParentKey(ByRef cmd As IDbCommand, ByRef info As JVLink_Stluct.ODDS_UMATAN_HEAD)
+		' Only the race key, indices 3 to 8, is used. makeDate is left out so a newer record still
+		' finds the old row.
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(3), info.year, 4))                      '開催年
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(4), info.monthDay, 4))                  '開催月日
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(5), info.jyoCD, 2))              '競馬場コード
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(6), info.kaiji, 2))              '回次
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(7), info.nichiji, 2))              '日次
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN_HEAD(8), info.raceNum, 2))              '競走番号
+	End Sub
+
+	'---------------------------------------------------------
+	'機能：オッズ情報の代表キーを持ち合わせた構造体を元に
+	'機能：    select/update/deleteなどのカラムに対するパラメータ構造体を作る
+	'引数：コマンドオブジェクト/オッズ情報構造体
+	'返値：セットしたコマンドオブジェクト
+	'---------------------------------------------------------
+	Public Sub SetInfoChildKey(ByRef cmd As IDbCommand, ByRef info As JVLink_Stluct.ODDS_UMATAN)
+		' The child key is the race key plus kumi (4 wide), so there is one row per combination;
+		' makeDate at index 0 is left out.
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(1), info.year, 4))                      '開催年
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(2), info.monthDay, 4))                  '開催月日
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(3), info.jyoCD, 2))              '競馬場コード
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(4), info.kaiji, 2))              '回次
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(5), info.nichiji, 2))              '日次
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(6), info.raceNum, 2))              '競走番号
+		cmd.Parameters.Add(EveryDbParameter.create(sql.paramODDS_UMATAN(7), info.kumi, 4))              '組番
+	End Sub
+
+End Class
