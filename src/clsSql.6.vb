@@ -498,6 +498,27 @@ End Class
 ''' <remarks></remarks>
 Public Class EveryDbParameter
     ''' <summary>
+    ''' 項目の桁数（LEN_n = n）
+    ''' </summary>
+    Public Enum Len
+        LEN_1 = 1
+        LEN_2 = 2
+        LEN_3 = 3
+        LEN_4 = 4
+        LEN_5 = 5
+        LEN_6 = 6
+        LEN_8 = 8
+        LEN_10 = 10
+        LEN_12 = 12
+        LEN_20 = 20
+        LEN_34 = 34
+        LEN_36 = 36
+        LEN_60 = 60
+        LEN_70 = 70
+        LEN_120 = 120
+    End Enum
+
+    ''' <summary>
     ''' This field is separate from clsSql.dbtype. It is reloaded from the setting on every
     ''' create call.
     ''' </summary>
