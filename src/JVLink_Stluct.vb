@@ -155,13 +155,13 @@ Partial Module JVLink_Stluct
         Const InfoCnt4 As Integer = 305
         Const InfoCnt5 As Integer = 815
         Const StartByte1 As Integer = 83
-        Const StartByte2 As Integer = 503
+        Const StartByte2 As Integer = 923
         Const StartByte3 As Integer = 1463
         Const StartByte4 As Integer = 6971
         Const StartByte5 As Integer = 12479
         Const ByteSize1 As Integer = 15
         Const ByteSize2 As Integer = 15
-        Const ByteSize3 As Integer = 36
+        Const ByteSize3 As Integer = 18
         Const ByteSize4 As Integer = 18
         Const ByteSize5 As Integer = 20
 

@@ -1,6 +1,5 @@
 Option Explicit On 
 
-Imports System.Data
 
 ''' <summary>
 ''' Same flow as clsImportRA, for RECORD rows. The key has nine parts, so rows for the same race
