@@ -196,7 +196,7 @@ Class clsDBImport
 
             msgBuff &= "例外情報１ : " + ex.Message + vbCrLf
             msgBuff &= "例外情報２ : " + ex.StackTrace + vbCrLf
-            msgBuff &= "ファイル名 : " + frmDataImport.strFileName + vbCrLf
+            msgBuff &= "ファイル名 : " + frmDataImport.DefInstance.strFileName + vbCrLf
             ' Code page 932 (Shift_JIS) decodes the raw record for the message. TrimEnd drops
             ' trailing padding.
             msgBuff &= "入力データ : " + System.Text.Encoding.GetEncoding(932).GetString(byteBuff).TrimEnd() + vbCrLf
