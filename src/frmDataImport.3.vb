@@ -176,7 +176,7 @@ Partial Friend Class frmDataImport
             ' Settings are reloaded at the start of every run, so changes made between scheduled
             ' runs take effect on the next one.
             loadSetting()
-
+            checkRegistry()
 
             If bErrorFlg = True Or bCancelFlg = True Then Exit Sub
 
@@ -771,6 +771,7 @@ Partial Friend Class frmDataImport
                            ByVal e As System.EventArgs) Handles MyBase.Load
         notifyIcon.Visible = True
 
+        checkRegistry()
         loadSetting()
         addTreeTable()
     End Sub
