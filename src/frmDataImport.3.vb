@@ -880,6 +880,7 @@ Partial Friend Class frmDataImport
             objConnect = New clsDBImport(True)
         Catch ex As Exception
             Dim message As String = "  データベースへの接続に失敗しました。処理を中止します。" & ex.Message
+            Throw New Exception(message)
         End Try
     End Sub
 

@@ -52,4 +52,18 @@ Public Class ProgramTests
             Assert.Equal(today, CStr(TestDb.Scalar(con, "SELECT Year || MonthDay FROM RACE")))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AnUnreachableDatabaseStopsTheUpdateWithItsMessage()
+        ProgramRun.InsideTrial()
+        Dim setting As clsSetting = ProgramRun.TestSetting()
+        setting.connectString = "Host=127.0.0.1;Port=1;Username=postgres;Password=postgres;Database=everydb_test"
+        setting.normalKind = New String() {"RACE"}
+
+        Dim log As String = ProgramRun.RunCmdline(setting, ProgramRun.NewFolder())
+
+        Assert.Contains("データベースへの接続に失敗しました。処理を中止します。", log)
+        Assert.Contains("ＤＢ更新処理を中止します。", log)
+        Assert.DoesNotContain("RACEの更新を開始", log)
+    End Sub
 End Class
