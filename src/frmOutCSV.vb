@@ -57,20 +57,12 @@ Public Class frmOutCSV
     ''' ファイルは SQL の実行に成功してから作る（上書き）。
     ''' </summary>
     Friend Shared Function exportCsv(ByVal fileName As String, ByVal sql As String) As Integer
-        If fileName Is Nothing OrElse fileName.Trim() = "" Then
-            Throw New ArgumentException("出力ファイル名が指定されていません。")
-        End If
-
         Dim count As Integer = 0
         Using con As IDbConnection = EveryDbConnection.create(True)
             con.Open()
             Using command As IDbCommand = con.CreateCommand()
                 command.CommandText = sql
                 Using reader As IDataReader = command.ExecuteReader()
-                    If reader.FieldCount = 0 Then
-                        Throw New Exception("SQLが列を返しませんでした。")
-                    End If
-
                     Dim fields(reader.FieldCount - 1) As String
                     Using writer As New StreamWriter(fileName, False, Encoding.GetEncoding(932))
                         writer.NewLine = vbCrLf

@@ -60,10 +60,6 @@ Public Class frmOutCSVALL
     ''' 1テーブルでも失敗すればそこで止め、テーブル名を付けた例外を投げる。
     ''' </summary>
     Friend Function exportAll(ByVal folder As String) As Integer
-        If folder Is Nothing OrElse folder.Trim() = "" Then
-            Throw New ArgumentException("出力フォルダが指定されていません。")
-        End If
-
         Dim tables As String() = clsDBSelecter.getTables()
         Dim total As Integer = 0
         prgTable.Minimum = 0
