@@ -46,13 +46,16 @@ Module ProgramRun
             start.WorkingDirectory = programFolder
             start.UseShellExecute = False
             start.RedirectStandardOutput = True
+            start.RedirectStandardError = True
             start.StandardOutputEncoding = System.Text.Encoding.UTF8
             start.EnvironmentVariables("MONO_IOMAP") = "all"
             start.EnvironmentVariables("LANG") = "C.UTF-8"
             start.EnvironmentVariables("JVLINK_DATA") = dataFolder
             Using program As Process = Process.Start(start)
+                Dim errors As Threading.Tasks.Task(Of String) = program.StandardError.ReadToEndAsync()
                 Dim output As String = program.StandardOutput.ReadToEnd()
                 Assert.True(program.WaitForExit(120000), "EveryDB.exe CMDLINE did not end")
+                Assert.True(output <> "", "EveryDB.exe CMDLINE wrote nothing; exit code " & program.ExitCode & ", standard error:" & vbLf & errors.Result)
                 Return output
             End Using
         Finally
