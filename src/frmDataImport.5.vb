@@ -35,7 +35,7 @@ Partial Class frmDataImport
 
     ''' <summary>
     ''' Runs the text in SqlBox and adds rows to the grid one at a time, until the row limit is
-    ''' passed or Stop is clicked. The buttons are restored in Finally, so an error leaves the form
+    ''' reached or Stop is clicked. The buttons are restored in Finally, so an error leaves the form
     ''' usable again.
     ''' </summary>
     Private Sub sqlExecuteReader()
@@ -84,7 +84,7 @@ Partial Class frmDataImport
                 Next
                 SqlGridView.Rows.Add(rowData)
                 i += 1
-                If i > sqlMax Then
+                If i >= sqlMax Then
                     Exit Do
                 End If
                 ' The stop flag is checked only between rows, after the current row has been
@@ -156,7 +156,7 @@ Partial Class frmDataImport
                 Next
                 SqlGridView.Rows.Add(rowData)
                 i += 1
-                If i > sqlMax Then
+                If i >= sqlMax Then
                     Exit Do
                 End If
                 If bSqlStopFlg = True Then

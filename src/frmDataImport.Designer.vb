@@ -1182,7 +1182,7 @@ Partial Class frmDataImport
         '
         'frmDataImport
         '
-        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.BackColor = System.Drawing.SystemColors.Control
         Me.ClientSize = New System.Drawing.Size(632, 423)
