@@ -84,11 +84,13 @@ Class clsImportHS
     ' 検索実行
     Dim rtnObject As Object = cmd1.ExecuteScalar
 
-    ' No row and a null makeDate are both treated as absent, so the record is inserted.
-    If DBNull.Value.Equals(rtnObject) Or rtnObject = Nothing Then
+    ' No row means the record is inserted; a row with a null makeDate is replaced.
+    If rtnObject Is Nothing Then
       ' データが見つからない場合
 
       Return (0)
+    ElseIf DBNull.Value.Equals(rtnObject) Then
+      Return (1)
 
     Else
       ' データが見つかった場合
@@ -261,10 +263,12 @@ Class clsImportHY
     ' 検索実行
     Dim rtnObject As Object = cmd1.ExecuteScalar
 
-    If DBNull.Value.Equals(rtnObject) Or rtnObject = Nothing Then
+    If rtnObject Is Nothing Then
       ' データが見つからない場合
 
       Return (0)
+    ElseIf DBNull.Value.Equals(rtnObject) Then
+      Return (1)
 
     Else
       ' データが見つかった場合
