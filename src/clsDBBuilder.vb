@@ -246,6 +246,7 @@ Friend Class clsDBBuilder
 
         ''use everydb に設定されているDBの変更
         con.ChangeDatabase(dbName)
+        Return True
     End Function
 
     ''' <summary>
@@ -324,6 +325,7 @@ Friend Class clsDBBuilder
 
             End Try
         Next
+        Return True
     End Function
 
 
