@@ -70,8 +70,8 @@ Class clsDBImport
                 Next
             Next
 
-            ' Returns the first missing name in clsDBBuilder.tableName order. Nothing means either
-            ' all tables exist or reading the schema threw.
+            ' Returns the first missing name in clsDBBuilder.tableName order. Nothing means all
+            ' tables exist; a failure while reading the schema is passed on to the caller.
             For Each tableName As String In tableNames
                 If Not besideInfo.Contains(tableName) Then
                     ret = tableName
@@ -80,6 +80,7 @@ Class clsDBImport
             Next
 
         Catch ex As Exception
+            Throw
         End Try
 
         Return ret
