@@ -130,7 +130,8 @@ Class clsDBSelecter
     End Sub
 
     Sub getDBInfo(ByRef item As EveryDB.clsDBItem)
-        ' Replaces the command created in the constructor on every call.
+        ' Disposes and replaces the previous command on every call.
+        If cmd IsNot Nothing Then cmd.Dispose()
         cmd = con.CreateCommand
 
         Dim WkData As Object
