@@ -56,7 +56,7 @@ Class clsImportHC
     End Function
 
     ''' <summary>
-    ''' Returns 0 when the key is absent (DBNull or no result), 1 when the stored makeDate is the
+    ''' Returns 0 when the key is absent (no result), 1 when the stored makeDate is null, the
     ''' same or older, and 2 when it is newer. The comparison is on text, so both values need the
     ''' same width.
     ''' </summary>
@@ -67,8 +67,10 @@ Class clsImportHC
         Dim value As Object = cmd1.ExecuteScalar()
         Dim data As String
 
-        If (System.DBNull.Value.Equals(value) Or value = Nothing) Then
+        If value Is Nothing Then
             Return 0
+        ElseIf System.DBNull.Value.Equals(value) Then
+            Return 1
         Else
             data = CType(value, String)
             If (data <= info.makeDate) Then
