@@ -62,10 +62,12 @@ Class clsImportHN
         Dim value As Object = cmd1.ExecuteScalar()
         Dim data As String
 
-        ' A DBNull result and no result at all both count as a missing row, which leads to an
-        ' insert.
-        If (System.DBNull.Value.Equals(value) Or value = Nothing) Then
+        ' No result at all counts as a missing row, which leads to an insert. A DBNull result is a
+        ' stored row with a null makeDate, which is replaced.
+        If value Is Nothing Then
             Return 0
+        ElseIf System.DBNull.Value.Equals(value) Then
+            Return 1
         Else
             data = CType(value, String)
             ' makeDate is compared as text, which follows recency only when both values have the
