@@ -198,9 +198,12 @@ Friend Class clsImportJ1
         cmd02.Parameters.Clear()
         SetInfoParentKey(cmd02, info)
         Dim object1 As Object = cmd02.ExecuteScalar
-        ' A null scalar or a DBNull result both mean no stored row for this key.
-        If DBNull.Value.Equals(object1) Or object1 = Nothing Then
+        ' A null scalar means no stored row for this key; a DBNull result means a row to replace.
+        If object1 Is Nothing Then
             CheckExistParent = 0
+            Exit Function
+        ElseIf DBNull.Value.Equals(object1) Then
+            CheckExistParent = 1
             Exit Function
         End If
         Dim cresult As String = CType(object1, String)
@@ -222,8 +225,11 @@ Friend Class clsImportJ1
         cmd03.Parameters.Clear()
         SetInfoChildKey1(cmd03, info)
         Dim object1 As Object = cmd03.ExecuteScalar
-        If DBNull.Value.Equals(object1) Or object1 = Nothing Then
+        If object1 Is Nothing Then
             CheckExistChild1 = 0
+            Exit Function
+        ElseIf DBNull.Value.Equals(object1) Then
+            CheckExistChild1 = 1
             Exit Function
         End If
         Dim cresult As String = CType(object1, String)
@@ -242,8 +248,11 @@ Friend Class clsImportJ1
         cmd04.Parameters.Clear()
         SetInfoChildKey2(cmd04, info)
         Dim object1 As Object = cmd04.ExecuteScalar
-        If DBNull.Value.Equals(object1) Or object1 = Nothing Then
+        If object1 Is Nothing Then
             CheckExistChild2 = 0
+            Exit Function
+        ElseIf DBNull.Value.Equals(object1) Then
+            CheckExistChild2 = 1
             Exit Function
         End If
         Dim cresult As String = CType(object1, String)
