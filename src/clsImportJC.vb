@@ -60,8 +60,10 @@ Class clsImportJC
 		Dim part As Object = cmd1.ExecuteScalar()
 		' Returns 0 when no row exists, 1 when the stored makeDate is the same or earlier
 		' (replace), and 2 when it is later (keep).
-		If System.DBNull.Value.Equals(part) Or part = Nothing Then
+		If part Is Nothing Then
 			CheckExistParent = 0
+		ElseIf System.DBNull.Value.Equals(part) Then
+			CheckExistParent = 1
 		Else
 			ret = CType(part, String)
 			' Text comparison, which follows numeric order only while both strings have the same
