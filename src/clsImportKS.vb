@@ -120,10 +120,12 @@ Friend Class clsImportKS
         Call Me.SetInfoParentKey(cmd1, info)
         'KISYU取得
         Dim dr As Object = cmd1.ExecuteScalar
-        ' ExecuteScalar gives Nothing when no row matches and DBNull when the value is null. Both
-        ' cases count as no stored row, so the record is inserted without a delete.
-        If System.DBNull.Value.Equals(dr) Or dr = Nothing Then
+        ' ExecuteScalar gives Nothing when no row matches and DBNull when the value is null. Only
+        ' Nothing counts as no stored row; a stored row with a null date is replaced.
+        If dr Is Nothing Then
             retValue = 0
+        ElseIf System.DBNull.Value.Equals(dr) Then
+            retValue = 1
         Else
             'レコードが見つかった場合、現在の作成日付と比較
             Dim beforeDate As String = dr
@@ -155,9 +157,11 @@ Friend Class clsImportKS
         Call Me.SetInfoChildKey(cmd2, info)
         'KISYU_SEISEKI取得
         Dim dr As Object = cmd2.ExecuteScalar
-        ' As in the parent check, both Nothing and DBNull lead to a plain insert.
-        If System.DBNull.Value.Equals(dr) Or dr = Nothing Then
+        ' As in the parent check, Nothing leads to a plain insert and DBNull to a replace.
+        If dr Is Nothing Then
             retValue = 0
+        ElseIf System.DBNull.Value.Equals(dr) Then
+            retValue = 1
         Else
             'レコードが見つかった場合、現在の作成日付と比較
             Dim beforeDate As String = dr
