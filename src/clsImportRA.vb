@@ -96,7 +96,7 @@ Class clsImportRA
         ' it.
         Dim sFileDate As String
         ' Holds the ExecuteScalar result. It is Nothing when no row matches and DBNull when the
-        ' selected value is null; both are treated as no stored row.
+        ' selected value is null; the first is no stored row, the second a stored row to replace.
         Dim tmp As Object
         'とりあえずコマンドのパラメータを初期化
         cmd1.Parameters.Clear()
@@ -105,9 +105,11 @@ Class clsImportRA
         'SQLを発行
         tmp = cmd1.ExecuteScalar()
         '結果セットを取る
-        If System.DBNull.Value.Equals(tmp) Or tmp = Nothing Then
+        If tmp Is Nothing Then
             'データが該当しない
             CheckExistParent = 0
+        ElseIf System.DBNull.Value.Equals(tmp) Then
+            CheckExistParent = 1
         Else
             ' The check below compares strings, not numbers. It follows numeric order only while
             ' both sides are digit strings of equal length, as with the LEN_8 date: "0099" sorts
