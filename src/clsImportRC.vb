@@ -85,7 +85,7 @@ Class clsImportRC
         ' Results: 0 no stored row, 1 stored date equal or earlier, 2 stored date later. An equal
         ' date replaces the row.
         Dim sFileDate As String
-        ' Nothing (no matching row) and DBNull (null value) both count as no stored row.
+        ' Nothing (no matching row) means no stored row; DBNull (null value), a row to replace.
         Dim tmp As Object
         'とりあえずコマンドのパラメータを初期化
         cmd1.Parameters.Clear()
@@ -94,9 +94,11 @@ Class clsImportRC
         'SQLを発行
         tmp = cmd1.ExecuteScalar()
         '結果セットを取る
-        If System.DBNull.Value.Equals(tmp) Or tmp = Nothing Then
+        If tmp Is Nothing Then
             'データが該当しない
             CheckExistParent = 0
+        ElseIf System.DBNull.Value.Equals(tmp) Then
+            CheckExistParent = 1
         Else
             ' The check below compares strings. It gives date order only while both sides are
             ' equal-length digit strings.
