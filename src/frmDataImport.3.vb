@@ -696,60 +696,61 @@ Partial Friend Class frmDataImport
 
         Try
 
-            Dim con As System.Data.IDbConnection = EveryDbConnection.create(True)
-            con.Open()
+            Using con As System.Data.IDbConnection = EveryDbConnection.create(True)
+                con.Open()
 
-            Dim strTableArray() As String = clsDBSelecter.getTables
+                Dim strTableArray() As String = clsDBSelecter.getTables
 
-            Dim strTableJapanArray() As String = clsDBSelecter.getTablesJpn
+                Dim strTableJapanArray() As String = clsDBSelecter.getTablesJpn
 
-            Dim objSelect As clsDBSelecter = New clsDBSelecter(con)
+                Dim objSelect As clsDBSelecter = New clsDBSelecter(con)
 
-            dbStatus.RowHeadersWidth = 40
+                dbStatus.RowHeadersWidth = 40
 
-            Dim i As Integer
-            Dim dbInfo As clsDBItem
+                Dim i As Integer
+                Dim dbInfo As clsDBItem
 
-            prgDbInit.Maximum = strTableArray.Length
-            prgDbInit.Value = 0
+                prgDbInit.Maximum = strTableArray.Length
+                prgDbInit.Value = 0
 
-            For i = 0 To strTableArray.Length - 1
+                For i = 0 To strTableArray.Length - 1
 
-                Application.DoEvents()
+                    Application.DoEvents()
 
-                ' Reset to False at the start, the flag ends the listing early when it becomes
-                ' True. DoEvents above lets that click be processed.
-                If boolShowTable = True Then
-                    Exit For
-                End If
+                    ' Reset to False at the start, the flag ends the listing early when it becomes
+                    ' True. DoEvents above lets that click be processed.
+                    If boolShowTable = True Then
+                        Exit For
+                    End If
 
-                dbInfo = New clsDBItem
-                dbInfo.num = i
-                dbInfo.tableName = strTableArray(i)
-                ' The Japanese table-name list must have the same order and at least the same
-                ' length as strTableArray.
-                dbInfo.tableJapan = strTableJapanArray(i)
+                    dbInfo = New clsDBItem
+                    dbInfo.num = i
+                    dbInfo.tableName = strTableArray(i)
+                    ' The Japanese table-name list must have the same order and at least the same
+                    ' length as strTableArray.
+                    dbInfo.tableJapan = strTableJapanArray(i)
 
-                objSelect.getDBInfo(dbInfo)
+                    objSelect.getDBInfo(dbInfo)
 
-                strOut = New String(4) {}
-                strOut(0) = String.Format("{0: 00}", dbInfo.num)
-                strOut(1) = dbInfo.tableName
-                strOut(2) = dbInfo.tableJapan
-                strOut(3) = String.Format("{0:#,##0}", dbInfo.record)
-                strOut(4) = dbInfo.firstDate & " - " & dbInfo.lastDate
+                    strOut = New String(4) {}
+                    strOut(0) = String.Format("{0: 00}", dbInfo.num)
+                    strOut(1) = dbInfo.tableName
+                    strOut(2) = dbInfo.tableJapan
+                    strOut(3) = String.Format("{0:#,##0}", dbInfo.record)
+                    strOut(4) = dbInfo.firstDate & " - " & dbInfo.lastDate
 
-                With dbStatus
-                    .Rows.Add(strOut)
-                    ' Rows were cleared first, so row i is the row just added.
-                    .Rows(i).Visible = True
-                End With
+                    With dbStatus
+                        .Rows.Add(strOut)
+                        ' Rows were cleared first, so row i is the row just added.
+                        .Rows(i).Visible = True
+                    End With
 
-                prgDbInit.Value += 1
+                    prgDbInit.Value += 1
 
-            Next i
+                Next i
 
-            dbStatus.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
+                dbStatus.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
+            End Using
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "接続エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -880,7 +881,7 @@ Partial Friend Class frmDataImport
             objConnect = New clsDBImport(True)
         Catch ex As Exception
             Dim message As String = "  データベースへの接続に失敗しました。処理を中止します。" & ex.Message
-            Throw New Exception(message)
+            Throw New Exception(message, ex)
         End Try
     End Sub
 
