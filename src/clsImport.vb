@@ -77,9 +77,12 @@ Class clsImportBR
         Dim o_ret As Object, s_ret As String
         o_ret = cmd1.ExecuteScalar
 
-        ' A missing row comes back as Nothing or DBNull, and both are treated as a new record.
-        If DBNull.Value.Equals(o_ret) = True Or o_ret = Nothing Then
+        ' A missing row comes back as Nothing and is a new record. A row whose makeDate is null
+        ' comes back as DBNull and is replaced.
+        If o_ret Is Nothing Then
             Return 0
+        ElseIf DBNull.Value.Equals(o_ret) Then
+            Return 1
         End If
 
         s_ret = CType(o_ret, String)
@@ -233,8 +236,10 @@ Class clsImportCC
         o_ret = cmd1.ExecuteScalar
 
         ' No row for the key means a new record.
-        If DBNull.Value.Equals(o_ret) = True Or o_ret = Nothing Then
+        If o_ret Is Nothing Then
             Return 0
+        ElseIf DBNull.Value.Equals(o_ret) Then
+            Return 1
         End If
 
         s_ret = CType(o_ret, String)

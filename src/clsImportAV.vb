@@ -68,8 +68,10 @@ Friend Class clsImportAV
 
         Dim ret As Object = cmd1.ExecuteScalar
         ' ExecuteScalar gives Nothing when no row matches the key; that case means insert.
-        If System.DBNull.Value.Equals(ret) Or ret = Nothing Then 'NULL
+        If ret Is Nothing Then 'NULL
             Return 0
+        ElseIf System.DBNull.Value.Equals(ret) Then
+            Return 1
         End If
 
         Dim strData As String = CStr(ret)

@@ -69,8 +69,10 @@ Friend Class clsImportBN
 
         Dim ret As Object = cmd1.ExecuteScalar
         ' No matching banusiCode returns Nothing here, which leads to an insert.
-        If System.DBNull.Value.Equals(ret) Or ret = Nothing Then 'NULL
+        If ret Is Nothing Then 'NULL
             Return 0
+        ElseIf System.DBNull.Value.Equals(ret) Then
+            Return 1
         End If
 
         Dim strData As String = CStr(ret)

@@ -133,12 +133,14 @@ Friend Class clsImportCH
         cmd1.Parameters.Clear()
         SetInfoParentKey(cmd1, info)
         ' ExecuteScalar yields the first column of the first row. When no row matches, the result
-        ' is Nothing or DBNull, and that is reported as 0, meaning insert.
+        ' is Nothing, and that is reported as 0, meaning insert.
         Dim ret_obj As Object = cmd1.ExecuteScalar
-        ' A missing row and a null creation date are treated the same way, and the record is
-        ' inserted.
-        If DBNull.Value.Equals(ret_obj) Or ret_obj = Nothing Then
+        ' A stored row with a null creation date is replaced.
+        If ret_obj Is Nothing Then
             CheckExistParent = 0
+            Exit Function
+        ElseIf DBNull.Value.Equals(ret_obj) Then
+            CheckExistParent = 1
             Exit Function
         End If
 
@@ -173,8 +175,11 @@ Friend Class clsImportCH
         Dim ret_obj As Object = cmd2.ExecuteScalar
         ' When the select finds no row for this trainer and year, the result is 0 and the child is
         ' inserted fresh.
-        If DBNull.Value.Equals(ret_obj) Or ret_obj = Nothing Then
+        If ret_obj Is Nothing Then
             CheckExistChild = 0
+            Exit Function
+        ElseIf DBNull.Value.Equals(ret_obj) Then
+            CheckExistChild = 1
             Exit Function
         End If
 

@@ -109,8 +109,10 @@ Friend Class clsImportDM
         Dim makeDate As String
 
         '該当データが存在しない場合
-        If DBNull.Value.Equals(ret) Or ret = Nothing Then
+        If ret Is Nothing Then
             Return 0
+        ElseIf DBNull.Value.Equals(ret) Then
+            Return 1
         Else
             ' This is an implicit conversion from the scalar result to a string. It relies on the
             ' selectMINING statement returning the stored makeDate as its first column.

@@ -397,10 +397,12 @@ Friend Class clsImportH1
         cmd02.Parameters.Clear()
         SetInfoParentKey(cmd02, info)
         tmp = cmd02.ExecuteScalar()
-        ' Both "no row" (Nothing) and a NULL column are reported as a new record, 0, which leads
-        ' to a plain insert.
-        If System.DBNull.Value.Equals(tmp) Or tmp = Nothing Then
+        ' "No row" (Nothing) is reported as a new record, 0, which leads to a plain insert. A NULL
+        ' column gives 1, so that row is replaced.
+        If tmp Is Nothing Then
             CheckExistParent = 0
+        ElseIf System.DBNull.Value.Equals(tmp) Then
+            CheckExistParent = 1
         Else
             ' The scalar returned by the select must be a string, or convertible to one, for the
             ' makeDate comparison below.
@@ -424,8 +426,10 @@ Friend Class clsImportH1
         cmd03.Parameters.Clear()
         SetInfoChildKey1(cmd03, info)
         tmp = cmd03.ExecuteScalar()
-        If System.DBNull.Value.Equals(tmp) Or tmp = Nothing Then
+        If tmp Is Nothing Then
             CheckExistChild1 = 0
+        ElseIf System.DBNull.Value.Equals(tmp) Then
+            CheckExistChild1 = 1
         Else
             tmpstr = CType(tmp, String)
             If tmpstr <= info.makeDate Then
@@ -445,8 +449,10 @@ Friend Class clsImportH1
         cmd04.Parameters.Clear()
         SetInfoChildKey2(cmd04, info)
         tmp = cmd04.ExecuteScalar()
-        If System.DBNull.Value.Equals(tmp) Or tmp = Nothing Then
+        If tmp Is Nothing Then
             CheckExistChild2 = 0
+        ElseIf System.DBNull.Value.Equals(tmp) Then
+            CheckExistChild2 = 1
         Else
             tmpstr = CType(tmp, String)
             If tmpstr <= info.makeDate Then
@@ -466,8 +472,10 @@ Friend Class clsImportH1
         cmd05.Parameters.Clear()
         SetInfoChildKey3(cmd05, info)
         tmp = cmd05.ExecuteScalar()
-        If System.DBNull.Value.Equals(tmp) Or tmp = Nothing Then
+        If tmp Is Nothing Then
             CheckExistChild3 = 0
+        ElseIf System.DBNull.Value.Equals(tmp) Then
+            CheckExistChild3 = 1
         Else
             tmpstr = CType(tmp, String)
             If tmpstr <= info.makeDate Then
@@ -487,8 +495,10 @@ Friend Class clsImportH1
         cmd06.Parameters.Clear()
         SetInfoChildKey4(cmd06, info)
         tmp = cmd06.ExecuteScalar()
-        If System.DBNull.Value.Equals(tmp) Or tmp = Nothing Then
+        If tmp Is Nothing Then
             CheckExistChild4 = 0
+        ElseIf System.DBNull.Value.Equals(tmp) Then
+            CheckExistChild4 = 1
         Else
             tmpstr = CType(tmp, String)
             If tmpstr <= info.makeDate Then
@@ -508,8 +518,10 @@ Friend Class clsImportH1
         cmd07.Parameters.Clear()
         SetInfoChildKey5(cmd07, info)
         tmp = cmd07.ExecuteScalar()
-        If System.DBNull.Value.Equals(tmp) Or tmp = Nothing Then
+        If tmp Is Nothing Then
             CheckExistChild5 = 0
+        ElseIf System.DBNull.Value.Equals(tmp) Then
+            CheckExistChild5 = 1
         Else
             tmpstr = CType(tmp, String)
             If tmpstr <= info.makeDate Then

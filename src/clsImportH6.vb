@@ -179,9 +179,11 @@ Class clsImportH6
         Dim value As Object = cmd2.ExecuteScalar()
         Dim data As String
 
-        ' A DBNull result and no result at all both count as a missing row.
-        If (System.DBNull.Value.Equals(value) Or value = Nothing) Then
+        ' No result at all counts as a missing row. A DBNull result is a stored row to replace.
+        If value Is Nothing Then
             Return 0
+        ElseIf System.DBNull.Value.Equals(value) Then
+            Return 1
         Else
             data = CType(value, String)
             ' Equal makeDates return 1, so delivering the same record again rewrites it.
@@ -203,8 +205,10 @@ Class clsImportH6
         Dim value As Object = cmd3.ExecuteScalar()
         Dim data As String
 
-        If (System.DBNull.Value.Equals(value) Or value = Nothing) Then
+        If value Is Nothing Then
             Return 0
+        ElseIf System.DBNull.Value.Equals(value) Then
+            Return 1
         Else
             data = CType(value, String)
             If (data <= info.makeDate) Then

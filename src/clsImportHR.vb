@@ -85,10 +85,12 @@ Friend Class clsImportHR
 
         ' ExecuteScalar returns the first column of the first row, or Nothing when no row matches.
         makeDateCol = cmd1.ExecuteScalar()
-        ' Nothing means no row. DBNull means a row whose make date is null. Both are treated as no
-        ' stored data and lead to an insert.
-        If System.DBNull.Value.Equals(makeDateCol) Or makeDateCol = Nothing Then
+        ' Nothing means no row and leads to an insert. DBNull means a row whose make date is null,
+        ' and that row is replaced.
+        If makeDateCol Is Nothing Then
             CheckExistParent = 0 'データなし
+        ElseIf System.DBNull.Value.Equals(makeDateCol) Then
+            CheckExistParent = 1
         Else
             Dim dateStr As String = CType(makeDateCol, String)
             ' The dates are compared as text, so this only orders them correctly when both are

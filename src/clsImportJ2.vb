@@ -155,8 +155,10 @@ Class clsImportJ2
 		' Returns 0 when no row exists, 1 when the stored makeDate is the same or earlier
 		' (replace), and 2 when it is later (keep). Here an equal makeDate means replace, unlike
 		' the strict test in CheckUpdateNeed.
-		If System.DBNull.Value.Equals(part) Or part = Nothing Then
+		If part Is Nothing Then
 			CheckExistParent = 0
+		ElseIf System.DBNull.Value.Equals(part) Then
+			CheckExistParent = 1
 		Else
 			ret = CType(part, String)
 			If ret <= info.makeDate Then
@@ -174,8 +176,10 @@ Class clsImportJ2
 		SetInfoChildKey(cmd3, info)
 
 		Dim part As Object = cmd3.ExecuteScalar()
-		If System.DBNull.Value.Equals(part) Or part = Nothing Then
+		If part Is Nothing Then
 			CheckExistChild = 0
+		ElseIf System.DBNull.Value.Equals(part) Then
+			CheckExistChild = 1
 		Else
 			ret = CType(part, String)
 			If ret <= info.makeDate Then

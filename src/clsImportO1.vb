@@ -210,10 +210,12 @@ Friend Class clsImportO1
 
         obj = cmd02.ExecuteScalar()
 
-        ' No row (Nothing) and a NULL column are both treated as absent and lead to a plain
-        ' insert.
-        If DBNull.Value.Equals(obj) Or obj = Nothing Then
+        ' No row (Nothing) leads to a plain insert. A NULL column means a stored row, which is
+        ' replaced.
+        If obj Is Nothing Then
             Return 0
+        ElseIf DBNull.Value.Equals(obj) Then
+            Return 1
         End If
 
         makeDate = CStr(obj)
@@ -240,8 +242,10 @@ Friend Class clsImportO1
 
         obj = cmd03.ExecuteScalar()
 
-        If DBNull.Value.Equals(obj) Or obj = Nothing Then
+        If obj Is Nothing Then
             Return 0
+        ElseIf DBNull.Value.Equals(obj) Then
+            Return 1
         End If
 
         makeDate = CStr(obj)
@@ -267,8 +271,10 @@ Friend Class clsImportO1
 
         obj = cmd04.ExecuteScalar()
 
-        If DBNull.Value.Equals(obj) Or obj = Nothing Then
+        If obj Is Nothing Then
             Return 0
+        ElseIf DBNull.Value.Equals(obj) Then
+            Return 1
         End If
 
         makeDate = CStr(obj)

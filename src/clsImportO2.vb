@@ -201,11 +201,13 @@ Class clsImportO2
         Dim strMakeDate As String
 
         ' ExecuteScalar yields Nothing when no row matches and DBNull when the column is null;
-        ' both count as no data.
+        ' the first counts as no data, the second as a row to replace.
         o = cmd2.ExecuteScalar()
 
-        If System.DBNull.Value.Equals(o) Or o = Nothing Then
+        If o Is Nothing Then
             Return 0
+        ElseIf System.DBNull.Value.Equals(o) Then
+            Return 1
         End If
 
         strMakeDate = CType(o, String)
@@ -234,8 +236,10 @@ Class clsImportO2
 
         o = cmd3.ExecuteScalar()
 
-        If System.DBNull.Value.Equals(o) Or o = Nothing Then
+        If o Is Nothing Then
             Return 0
+        ElseIf System.DBNull.Value.Equals(o) Then
+            Return 1
         End If
 
         strMakeDate = CType(o, String)

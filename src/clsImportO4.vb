@@ -214,10 +214,12 @@ Class clsImportO4
 
 		makeDate = cmd2.ExecuteScalar()
 
-		' ExecuteScalar gives Nothing when no row matches and DBNull when the column is null; both
-		' count as not stored.
-		If System.DBNull.Value.Equals(makeDate) Or makeDate = Nothing Then
+		' ExecuteScalar gives Nothing when no row matches and DBNull when the column is null; the
+		' first counts as not stored, the second as a stored row to replace.
+		If makeDate Is Nothing Then
 			Return 0
+		ElseIf System.DBNull.Value.Equals(makeDate) Then
+			Return 1
 		Else
 			tmp = CType(makeDate, String)
 
@@ -247,8 +249,10 @@ Class clsImportO4
 
 		makeDate = cmd3.ExecuteScalar()
 
-		If System.DBNull.Value.Equals(makeDate) Or makeDate = Nothing Then
+		If makeDate Is Nothing Then
 			Return 0
+		ElseIf System.DBNull.Value.Equals(makeDate) Then
+			Return 1
 		Else
 			tmp = CType(makeDate, String)
 

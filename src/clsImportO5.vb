@@ -213,10 +213,12 @@ Class clsImportO5
 
 		makeDate = cmd2.ExecuteScalar()
 
-		' Nothing means no matching row and DBNull means a null column; both are treated as not
-		' stored.
-		If System.DBNull.Value.Equals(makeDate) Or makeDate = Nothing Then
+		' Nothing means no matching row and DBNull means a null column; the first is treated as not
+		' stored, the second as a stored row to replace.
+		If makeDate Is Nothing Then
 			Return 0
+		ElseIf System.DBNull.Value.Equals(makeDate) Then
+			Return 1
 		Else
 			tmp = CType(makeDate, String)
 
@@ -246,8 +248,10 @@ Class clsImportO5
 
 		makeDate = cmd3.ExecuteScalar()
 
-		If System.DBNull.Value.Equals(makeDate) Or makeDate = Nothing Then
+		If makeDate Is Nothing Then
 			Return 0
+		ElseIf System.DBNull.Value.Equals(makeDate) Then
+			Return 1
 		Else
 			tmp = CType(makeDate, String)
 

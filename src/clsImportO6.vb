@@ -198,10 +198,12 @@ Class clsImportO6
         SetInfoParentKey(cmd2, info)        ' キーをセット
         Dim obj As Object
         obj = cmd2.ExecuteScalar()
-        ' No stored row (Nothing or DBNull) means a plain insert.
-        If System.DBNull.Value.Equals(obj) Or obj = Nothing Then       ' 追加する
+        ' No stored row (Nothing) means a plain insert; a null make date (DBNull) means a replace.
+        If obj Is Nothing Then       ' 追加する
 
             Return 0
+        ElseIf System.DBNull.Value.Equals(obj) Then
+            Return 1
 
         Else
 
@@ -230,9 +232,11 @@ Class clsImportO6
         SetInfoChildKey(cmd3, info)        ' キーをセット
         Dim obj As Object
         obj = cmd3.ExecuteScalar()
-        If System.DBNull.Value.Equals(obj) Or obj = Nothing Then       ' 追加する
+        If obj Is Nothing Then       ' 追加する
 
             Return 0
+        ElseIf System.DBNull.Value.Equals(obj) Then
+            Return 1
 
         Else
 

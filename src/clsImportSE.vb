@@ -66,8 +66,10 @@ Class clsImportSE
         Call SetInfoParentKey(cmd1, info)
         Dim md As Object = cmd1.ExecuteScalar()
 
-        If System.DBNull.Value.Equals(md) Or md = Nothing Then
+        If md Is Nothing Then
             Return 0
+        ElseIf System.DBNull.Value.Equals(md) Then
+            Return 1
         End If
         ' makeDate values are compared as strings of the same width. An equal value counts as
         ' newer, so a record re-sent with the same makeDate still replaces the row.

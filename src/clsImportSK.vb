@@ -62,8 +62,10 @@ Class clsImportSK
         Call SetInfoParentKey(cmd1, info)
         Dim md As Object = cmd1.ExecuteScalar()
 
-        If System.DBNull.Value.Equals(md) Or md = Nothing Then
+        If md Is Nothing Then
             Return 0
+        ElseIf System.DBNull.Value.Equals(md) Then
+            Return 1
         End If
         ' String comparison of makeDate. Equal values count as newer, so a re-sent record replaces
         ' the row.

@@ -61,8 +61,10 @@ Class clsImportTC
         Call SetInfoParentKey(cmd1, info)
         Dim md As Object = cmd1.ExecuteScalar()
 
-        If System.DBNull.Value.Equals(md) Or md = Nothing Then
+        If md Is Nothing Then
             Return 0
+        ElseIf System.DBNull.Value.Equals(md) Then
+            Return 1
         End If
         ' String comparison of makeDate. An equal value counts as newer and replaces the row.
         Dim strMakeDate As String = CType(md, String)

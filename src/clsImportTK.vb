@@ -85,16 +85,17 @@ Class clsImportTK
     End Function
 
     ''' <summary>
-    ''' Result codes: 0 means no stored row, or a null creation date. 1 means the stored makeDate is
-    ''' equal or older, so the row is replaced. 2 means the stored makeDate is newer, so the row is
-    ''' kept.
+    ''' Result codes: 0 means no stored row. 1 means the stored makeDate is null, equal or older,
+    ''' so the row is replaced. 2 means the stored makeDate is newer, so the row is kept.
     ''' </summary>
     Private Function CheckExistParent(ByRef info As JVLink_Stluct.TOKU_RACE) As Integer
         cmd1.Parameters.Clear()
         SetInfoParentKey(cmd1, info)
         Dim obj As Object = cmd1.ExecuteScalar()
-        If DBNull.Value.Equals(obj) Or obj = Nothing Then
+        If obj Is Nothing Then
             Return 0
+        ElseIf DBNull.Value.Equals(obj) Then
+            Return 1
         End If
         Dim data As String = CStr(obj)
         ' makeDate is compared as a string, character by character. For equal-width digit strings
@@ -115,8 +116,10 @@ Class clsImportTK
         cmd2.Parameters.Clear()
         SetInfoChildKey(cmd2, info)
         Dim obj As Object = cmd2.ExecuteScalar()
-        If DBNull.Value.Equals(obj) Or obj = Nothing Then
+        If obj Is Nothing Then
             Return 0
+        ElseIf DBNull.Value.Equals(obj) Then
+            Return 1
         End If
         Dim data As String = CStr(obj)
         If CStr(data) <= info.makeDate Then

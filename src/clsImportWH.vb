@@ -65,8 +65,10 @@ Class clsImportWH
         SetInfoParentKey(cmd1, info)
 
         Dim md As Object = cmd1.ExecuteScalar
-        If DBNull.Value.Equals(md) Or md = Nothing Then
+        If md Is Nothing Then
             Return 0
+        ElseIf DBNull.Value.Equals(md) Then
+            Return 1
         End If
 
         ' makeDate is an 8-digit YYYYMMDD text, so comparing the strings compares the dates.
