@@ -21,6 +21,8 @@ Public Class ProgramTests
             ProgramRun.InsideTrial()
             Dim data As String = ProgramRun.NewFolder()
             ProgramRun.WriteJvFile(data, "RACE", "20241201120000RACE.jvd", RA("20241201"), SE("20241201", "01"), SE("20241201", "02"))
+            ' A stored race whose makeDate is null is replaced by the record.
+            TestDb.Execute(con, "INSERT INTO RACE (Year, MonthDay, JyoCD, Kaiji, Nichiji, RaceNum) VALUES ('2024', '1201', '05', '04', '08', '11')")
             Dim setting As clsSetting = ProgramRun.TestSetting()
             setting.normalKind = New String() {"TOKU", "RACE"}
 
@@ -29,6 +31,7 @@ Public Class ProgramTests
             Assert.Contains("TOKUは新しいデータがありません", log)
             Assert.Matches("RACEの更新完了 \[親件数\] +3 +\[子件数\] +3", log)
             Assert.Equal(1L, CLng(TestDb.Scalar(con, "SELECT COUNT(*) FROM RACE WHERE Year = '2024' AND RaceNum = '11'")))
+            Assert.Equal("20241201", CStr(TestDb.Scalar(con, "SELECT makeDate FROM RACE")))
             Assert.Equal(2L, CLng(TestDb.Scalar(con, "SELECT COUNT(*) FROM UMA_RACE")))
         End Using
     End Sub
