@@ -103,7 +103,7 @@ Partial Friend Class frmDataImport
         ' The interval is counted from the end of each mainLogic run, not its start. With
         ' betweenNormal = 30 and a run of 5 minutes, runs start 35 minutes apart.
         Dim interval As Integer = clsSettingManage.setting.betweenNormal
-        Dim strInterval As New TimeSpan(0, interval, 0)
+        Dim intervalSpan As New TimeSpan(0, interval, 0)
 
         Dim delayInterval As TimeSpan = New TimeSpan(0, 0, 0)
         Dim now As Date = Date.Now
@@ -146,8 +146,8 @@ Partial Friend Class frmDataImport
                         ' next run start as soon as it is resumed.
                         delayInterval = Date.Now - now
 
-                        span = strInterval - delayInterval
-                        If delayInterval > strInterval Then
+                        span = intervalSpan - delayInterval
+                        If delayInterval > intervalSpan Then
                             Exit While
                         End If
 
@@ -253,7 +253,7 @@ Partial Friend Class frmDataImport
                         boolScheduleMode = True
 
                         '① 更新対象レコードの宣言
-                        isUpdateRecord = clsSettingManage.getUpdateRecord(True, "YSCH", lngOptionFlag, boolScheduleMode)
+                        updateRecords = clsSettingManage.getUpdateRecord(True, "YSCH", lngOptionFlag, boolScheduleMode)
 
                         '②YSCHをJVOpen～JVGets～JVCloseする処理は getJvData()に任せる
                         getJvData(New String() {"YSCH"})
@@ -370,7 +370,7 @@ Partial Friend Class frmDataImport
                 lngRecDataChild = status.valRecChild
 
                 '① 更新対象レコードの宣言
-                isUpdateRecord = clsSettingManage.getUpdateRecord(True,
+                updateRecords = clsSettingManage.getUpdateRecord(True,
                                                                 strDataSpec(i),
                                                                 lngOptionFlag,
                                                                 boolScheduleMode)
@@ -509,7 +509,7 @@ Partial Friend Class frmDataImport
                 lngRecDataChild = status.valRecChild
 
                 '① 更新対象レコードの宣言
-                isUpdateRecord = clsSettingManage.getUpdateRecord(
+                updateRecords = clsSettingManage.getUpdateRecord(
                     False, strDataSpec(i), lngOptionFlag, boolScheduleMode)
 
                 '時系列オッズであるか
@@ -686,7 +686,7 @@ Partial Friend Class frmDataImport
     Private Sub refreshDbInfo()
 
         Dim strOut() As String  '作成文字列
-        boolShowTable = False
+        bShowTableStopFlg = False
 
         btnInitTable.Enabled = False
         btnRefresh.Enabled = False
@@ -719,7 +719,7 @@ Partial Friend Class frmDataImport
 
                     ' Reset to False at the start, the flag ends the listing early when it becomes
                     ' True. DoEvents above lets that click be processed.
-                    If boolShowTable = True Then
+                    If bShowTableStopFlg = True Then
                         Exit For
                     End If
 
@@ -843,32 +843,32 @@ Partial Friend Class frmDataImport
         rtDataKubun = New Hashtable()
 
         '        SE     *                      新着・変更馬
-        rtDataKubun.Add("0B12", 2)
+        rtDataKubun.Add("0B12", KAISAI_UNIT)
         '        O1     *                        速報・単勝
-        rtDataKubun.Add("0B30", 1)
+        rtDataKubun.Add("0B30", RACE_UNIT)
         '        O2     *                         速報・複勝
-        rtDataKubun.Add("0B31", 1)
+        rtDataKubun.Add("0B31", RACE_UNIT)
         '        O3     *                         速報・枠連
-        rtDataKubun.Add("0B32", 1)
+        rtDataKubun.Add("0B32", RACE_UNIT)
         '        O4     *                         速報・馬連
-        rtDataKubun.Add("0B33", 1)
+        rtDataKubun.Add("0B33", RACE_UNIT)
         '        O5     *                         速報・ワイド
-        rtDataKubun.Add("0B34", 1)
+        rtDataKubun.Add("0B34", RACE_UNIT)
         '        O6     *                         速報・馬単
-        rtDataKubun.Add("0B35", 1)
+        rtDataKubun.Add("0B35", RACE_UNIT)
         '        O7     *                         速報・３連複
-        rtDataKubun.Add("0B36", 1)
+        rtDataKubun.Add("0B36", RACE_UNIT)
         '        O8     *                         速報・３連単
-        rtDataKubun.Add("0B20", 1)
+        rtDataKubun.Add("0B20", RACE_UNIT)
         '        UM     *                       新着・登録馬
-        rtDataKubun.Add("0B11", 2)
+        rtDataKubun.Add("0B11", KAISAI_UNIT)
         '        KS     *                        新着・騎手
-        rtDataKubun.Add("0B14", 2)
+        rtDataKubun.Add("0B14", KAISAI_UNIT)
         '        CH     *                        新着・調教師
-        rtDataKubun.Add("0B13", 2)
+        rtDataKubun.Add("0B13", KAISAI_UNIT)
         'オッズデータの追加
-        rtDataKubun.Add("0B41", 1)
-        rtDataKubun.Add("0B42", 1)
+        rtDataKubun.Add("0B41", RACE_UNIT)
+        rtDataKubun.Add("0B42", RACE_UNIT)
     End Sub
 
     ''' <summary>
@@ -954,79 +954,79 @@ Partial Friend Class frmDataImport
 
         If lngReturnCode < 0 Then
 
-            Dim strReturnCode As String = ""
+            Dim strMsg As String = ""
             Select Case lngReturnCode
                 Case -1
-                    strReturnCode = "JVOPENエラー(001)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(001)が発生しました。" & vbCrLf _
                                   & "指定されたパラメータに合致する新しいデータがサーバーに存在しません。"
-                    strReturnCode = strReturnCode & " データ種別:" & dataSpec
+                    strMsg = strMsg & " データ種別:" & dataSpec
                     If rtFlg = True Then
-                        strReturnCode = strReturnCode & " キー:" & key
+                        strMsg = strMsg & " キー:" & key
                     End If
-                    Throw New EveryDbException(strReturnCode)
+                    Throw New EveryDbException(strMsg)
                 Case -2
-                    strReturnCode = "JVOPENエラー(002)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(002)が発生しました。" & vbCrLf _
                                   & "セットアップダイアログでキャンセルが押されました。"
                 Case -111
-                    strReturnCode = "JVOPENエラー(111)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(111)が発生しました。" & vbCrLf _
                                   & "dataspecパラメータが不正です。開発元へ問い合わせて下さい。"
-                    strReturnCode = strReturnCode & " データ種別:" & dataSpec
+                    strMsg = strMsg & " データ種別:" & dataSpec
                     If rtFlg = True Then
-                        strReturnCode = strReturnCode & " キー:" & key
+                        strMsg = strMsg & " キー:" & key
                     End If
                 Case -112
-                    strReturnCode = "JVOPENエラー(112)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(112)が発生しました。" & vbCrLf _
                                   & "fromtimeパラメータが不正です。開発元へ問い合わせて下さい。"
                 Case -114
-                    strReturnCode = "JVOPENエラー(114)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(114)が発生しました。" & vbCrLf _
                                   & "keyパラメータが不正です。開発元へ問い合わせて下さい。"
                 Case -115
-                    strReturnCode = "JVOPENエラー(115)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(115)が発生しました。" & vbCrLf _
                                   & "optionパラメータが不正です。開発元へ問い合わせて下さい。"
                 Case -116
-                    strReturnCode = "JVOPENエラー(116)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(116)が発生しました。" & vbCrLf _
                                   & "dataspecとoptionパラメータが不正です。開発元へ問い合わせて下さい。"
                 Case -201
-                    strReturnCode = "JVOPENエラー(201)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(201)が発生しました。" & vbCrLf _
                                   & "JVInitが行われていません。開発元へ問い合わせて下さい。"
                 Case -202
-                    strReturnCode = "JVOPENエラー(202)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(202)が発生しました。" & vbCrLf _
                                   & "前回JVCloseが行われませんでした。開発元へ問い合わせて下さい。"
                 Case -211
-                    strReturnCode = "JVOPENエラー(211)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(211)が発生しました。" & vbCrLf _
                                   & "レジストリが不正です。JRA-VANへ問い合わせて下さい。"
                 Case -301
-                    strReturnCode = "JVOPENエラー(301)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(301)が発生しました。" & vbCrLf _
                                   & "認証エラーです。サービスキーを確認して下さい。"
                 Case -302
-                    strReturnCode = "JVOPENエラー(302)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(302)が発生しました。" & vbCrLf _
                                   & "サービスキーの有効期限切れです。サービスキーを確認して下さい。"
                 Case -303
-                    strReturnCode = "JVOPENエラー(303)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(303)が発生しました。" & vbCrLf _
                                   & "サービスキーが設定されていません。サービスキーを確認して下さい。"
                 Case -401
-                    strReturnCode = "JVOPENエラー(401)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(401)が発生しました。" & vbCrLf _
                                   & "JV-LINK内部エラーが発生しました。JRA-VANへ問い合わせて下さい。"
                 Case -411
-                    strReturnCode = "JVOPENエラー(411)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(411)が発生しました。" & vbCrLf _
                                   & "サーバエラー(NotFound)が発生しました。JRA-VANへ問い合わせて下さい。"
                 Case -412
-                    strReturnCode = "JVOPENエラー(412)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(412)が発生しました。" & vbCrLf _
                                   & "サーバエラー(Forbidden)が発生しました。JRA-VANへ問い合わせて下さい。"
                 Case -413
-                    strReturnCode = "JVOPENエラー(413)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(413)が発生しました。" & vbCrLf _
                                   & "サーバエラー(その他)が発生しました。JRA-VANへ問い合わせて下さい。"
                 Case -421
-                    strReturnCode = "JVOPENエラー(421)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(421)が発生しました。" & vbCrLf _
                                   & "サーバエラー(応答不正)が発生しました。JRA-VANへ問い合わせて下さい。"
                 Case -431
-                    strReturnCode = "JVOPENエラー(431)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(431)が発生しました。" & vbCrLf _
                                   & "サーバエラー(内部エラー)が発生しました。JRA-VANへ問い合わせて下さい。"
                 Case -501
-                    strReturnCode = "JVOPENエラー(501)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(501)が発生しました。" & vbCrLf _
                                   & "セットアップCD-ROMが無効です。CD-ROMを確認下さい。"
                 Case -504
-                    strReturnCode = "JVOPENエラー(504)が発生しました。" & vbCrLf _
+                    strMsg = "JVOPENエラー(504)が発生しました。" & vbCrLf _
                                   & "サーバーがメンテナンス中です。"
                 Case Else
                     '無視
@@ -1034,7 +1034,7 @@ Partial Friend Class frmDataImport
             ' Negative codes not listed above still reach this Throw, with an empty message. Only
             ' -1 uses EveryDbException, so callers can tell "no new data" apart from real
             ' failures.
-            Throw New Exception(strReturnCode)
+            Throw New Exception(strMsg)
         End If
 
     End Sub

@@ -29,7 +29,7 @@ Partial Class frmDataImport
                 recordspec = Encoding.GetEncoding(932).GetString(byteBuff, 0, 2)
 
                 '更新対象のレコードでない場合は処理をスキップ
-                If Not isUpdateRecord.Contains(recordspec) Then
+                If Not updateRecords.Contains(recordspec) Then
                     ' Records that are skipped are neither inserted nor counted, and byteBuff is
                     ' not reset for them.
                     Exit Select
@@ -159,12 +159,12 @@ Partial Class frmDataImport
                 End If
 
                 ' boolUpdateJudge is set only at a file boundary, so just the first record of each
-                ' file is tested. If that record type is not in isUpdateRecord, the rest of the
+                ' file is tested. If that record type is not in updateRecords, the rest of the
                 ' file is skipped with JVSkip.
                 If boolUpdateJudge Then
                     boolUpdateJudge = False
                     '更新対象のレコードか
-                    If Not isUpdateRecord.Contains(recordspec) Then
+                    If Not updateRecords.Contains(recordspec) Then
                         '更新対象のレコード以外は処理をスキップ
                         switchFile(spec)
                         '次のファイルへスキップする
@@ -300,9 +300,7 @@ Partial Class frmDataImport
     ''' <remarks></remarks>
     ''' -------------------------------------------------------------------------------
     Private Sub getRtOpenKeys(ByVal localDataSpec As String)
-        Const MAX_DATA_KUBUN As Integer = 1
         Dim currentDataKubun As Integer = 0
-        Dim currentMonthDayCourse As String = "00000000000000"
 
         'キーのリストを初期化
         Dim listRtOpen As New ArrayList
@@ -317,11 +315,11 @@ Partial Class frmDataImport
             ' For example, 3 entries give 36 keys, and duplicates are not removed in this branch.
             ' With any other kubun, each distinct kaisaiId is added once. An empty listSchedule
             ' gives an empty key array.
-            If currentDataKubun = MAX_DATA_KUBUN Then
+            If currentDataKubun = RACE_UNIT Then
                 'レースIDに01～12を付加したキーを追加
-                For monthNow As Integer = 1 To 12
+                For raceNum As Integer = 1 To 12
                     listRtOpen.Add(listSchedule(i).raceId + _
-                        String.Format("{0:00}", monthNow))
+                        String.Format("{0:00}", raceNum))
                 Next
             Else
                 '既存キーがなければ開催IDを追加
@@ -350,7 +348,7 @@ Partial Class frmDataImport
 
         ' The stop flag is cleared before the loop. btnStopDbInit sets it, and DoEvents in the
         ' loop lets that click be handled between table drops.
-        boolInitTable = False
+        bInitTableStopFlg = False
 
         btnRefresh.Enabled = False
         btnInitTable.Enabled = False
@@ -380,7 +378,7 @@ Partial Class frmDataImport
                 Application.DoEvents()
 
                 '中止ボタン処理
-                If boolInitTable Then
+                If bInitTableStopFlg Then
                     Exit For
                 End If
 
@@ -409,9 +407,9 @@ Partial Class frmDataImport
     End Sub
 
     Private Sub btnStopDbInit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStopDbInit.Click
-        ' boolShowTable is raised here as well as the table-clear stop flag.
-        boolInitTable = True
-        boolShowTable = True
+        ' The table-listing stop flag is raised here as well as the table-clear stop flag.
+        bInitTableStopFlg = True
+        bShowTableStopFlg = True
     End Sub
 #End Region
 
@@ -878,9 +876,7 @@ Partial Class frmDataImport
         selectedNode = treeViewSql.SelectedNode
         ' The selected node's Name is used as the schema key, so only table nodes carry a table
         ' name.
-        Dim schema As String = selectedNode.Name
-        Dim bindingSource = New BindingSource
-        Dim rowmax As Integer = Convert.ToInt32(numSqlMax.Value)
+        Dim tableName As String = selectedNode.Name
 
         Try
             btnSqlGo.Enabled = False
@@ -889,10 +885,9 @@ Partial Class frmDataImport
             ' DoEvents lets the "running" text and the disabled buttons repaint before the
             ' blocking GetSchema call.
             Application.DoEvents()
-            Dim table As DataTable = EveryDbConnection.GetSchema(schema)
-            bindingSource.DataSource = CType(table, DataTable)
+            Dim table As DataTable = EveryDbConnection.GetSchema(tableName)
 
-            SqlGridView.DataSource = CType(table, DataTable)
+            SqlGridView.DataSource = table
             SqlGridView.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
             sqlConsole.Text = "SQLの実行が正常終了しました。DBからの返却件数：" & String.Format("{0:#,##0}", table.Rows.Count) & " 件"
         Catch excp As Exception

@@ -1,7 +1,7 @@
 Partial Class frmDataImport
     Inherits System.Windows.Forms.Form
 
-#Region "アマゾネス"
+#Region "SQL発行・CSV出力"
 
     Private Sub treeViewSql_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles treeViewSql.MouseDoubleClick
         Dim hitNode As TreeNode = treeViewSql.GetNodeAt(e.X, e.Y)
@@ -39,7 +39,6 @@ Partial Class frmDataImport
     ''' usable again.
     ''' </summary>
     Private Sub sqlExecuteReader()
-        Dim bs As New BindingSource
         Dim sqlMax As Integer = numSqlMax.Value
 
         Dim sqlBoxStr As String = SqlBox.Text
@@ -115,7 +114,6 @@ Partial Class frmDataImport
     ''' selected node, and that node's Name is used as the table name.
     ''' </summary>
     Private Sub sqlGetAllReader()
-        Dim bs As New BindingSource
         Dim sqlMax As Integer = numSqlMax.Value
         Dim selectedNode As TreeNode = treeViewSql.SelectedNode
         Dim tableName As String = selectedNode.Name

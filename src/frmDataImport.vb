@@ -186,8 +186,8 @@ Partial Friend Class frmDataImport
     Private errerMsg As String             '' エラーメッセージ
     Private lngRecDataParent As Integer = 0
     Private lngRecDataChild As Integer = 0
-    Private boolInitTable As Boolean = False
-    Private boolShowTable As Boolean = False
+    Private bInitTableStopFlg As Boolean = False
+    Private bShowTableStopFlg As Boolean = False
     Private judgeFileName As String
     Private strFromTime As String
     Private lngOptionFlag As String
@@ -195,7 +195,7 @@ Partial Friend Class frmDataImport
     Private rtOpenKeys() As String
     Private isJikei As Boolean = False
     Private [from] As DateTime 'スケジュールDL中に、最初のレースのDL完了が表示された日付を代入
-    Private isUpdateRecord As ArrayList
+    Private updateRecords As ArrayList
     Private boolUpdateJudge As Boolean = True 'JVゲートウェイログに表示するメッセージ(更新ファイル): レコード名 初回のみ作成
     Private boolInitialJudge As Boolean = True 'JVゲートウェイログに表示するメッセージ(更新ファイル): レコード名 初回のみ作成
     Private boolScheduleMode As Boolean = False 'スケジュール処理中ならtrue。
