@@ -258,7 +258,6 @@ Friend Class clsDBBuilder
         ' createSql returns fresh strings on every call. The dbType 3 rewrite below changes only
         ' this local copy, so a second call with another dbType starts from the unmodified text.
         Dim sql() As String = createSql()
-        Dim tabName() As String = tableName()
         ' This is an Oracle session setting. With CHAR length semantics a column declared
         ' VARCHAR(n) holds n characters rather than n bytes. That matters when a character takes
         ' more than one byte, as can happen in the name and title columns. It lasts only for the

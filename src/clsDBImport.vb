@@ -10,8 +10,6 @@ Class clsDBImport
     '処理担当オブジェクト用
     Private ImportObj As Object '処理担当オブジェクト
     Private gCon As System.Data.IDbConnection
-    Private regex As System.Text.RegularExpressions.Regex
-    Private m As System.Text.RegularExpressions.Match
 
     Public Shared cntError As Integer
 
@@ -24,7 +22,7 @@ Class clsDBImport
             gCon = EveryDbConnection.create(isDbExists)
             gCon.Open()
         Catch ex As Exception
-            Throw New Exception("  データベースへの接続に失敗しました。処理を中止します。")
+            Throw New Exception(MsgList.DB_CONNECT_ERROR)
         End Try
     End Sub
     Sub close()
@@ -46,34 +44,31 @@ Class clsDBImport
     Function checkExistTables() As String
         Dim ret As String = Nothing
         Dim schema As DataTable
-        Dim columnName As DataRow
-        Dim columnCell As DataColumn
-        Dim currentName As Object
+        Dim schemaRow As DataRow
+        Dim schemaColumn As DataColumn
+        Dim connection As Object
 
         Try
             Dim tableNames() As String = clsDBBuilder.tableName
-            Dim besideInfo As ArrayList = New ArrayList
-            currentName = gCon
+            Dim cellTexts As ArrayList = New ArrayList
+            connection = gCon
             ' Called through an Object variable because IDbConnection has no GetSchema; the call
             ' is resolved at run time against the concrete connection.
-            schema = currentName.GetSchema("Tables")
-
-            besideInfo.Clear()
-            besideInfo.TrimToSize()
+            schema = connection.GetSchema("Tables")
 
             ' Every cell of every schema row is collected in upper case, not only the name column.
             ' A table counts as present if its name appears in any column, and the names in
             ' clsDBBuilder.tableName must be upper case for Contains to match.
-            For Each columnName In schema.Rows
-                For Each columnCell In schema.Columns
-                    besideInfo.Add(columnName.Item(columnCell).ToString.ToUpper)
+            For Each schemaRow In schema.Rows
+                For Each schemaColumn In schema.Columns
+                    cellTexts.Add(schemaRow.Item(schemaColumn).ToString.ToUpper)
                 Next
             Next
 
             ' Returns the first missing name in clsDBBuilder.tableName order. Nothing means all
             ' tables exist; a failure while reading the schema is passed on to the caller.
             For Each tableName As String In tableNames
-                If Not besideInfo.Contains(tableName) Then
+                If Not cellTexts.Contains(tableName) Then
                     ret = tableName
                     Exit For
                 End If
