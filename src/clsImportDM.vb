@@ -38,7 +38,6 @@ Friend Class clsImportDM
     '---------------------------------------------------------------------------------------
     Public Function Add(ByRef bBuff() As Byte) As Integer
         Dim dm As New JVLink_Stluct.JV_DM
-        Dim retCode As Integer
 
         'バッファを構造体に分解
         dm.SetData(bBuff)
@@ -46,12 +45,9 @@ Friend Class clsImportDM
         'データをテーブルに追加
         AddParent(dm.parentInfo)
 
-        'リターンコード指定
-        retCode = 1
-
         ' The result is 1 even when AddParent skips an older record. Callers cannot tell an
         ' insert, a replace and a skip apart from this value.
-        Return retCode
+        Return 1
     End Function
 
     '---------------------------------------------------------------------------------------

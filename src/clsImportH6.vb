@@ -138,20 +138,20 @@ Class clsImportH6
         cmd1.Parameters.Add(EveryDbParameter.create(SharedSql.sql.paramHYOSU2(8), info.raceNum, 2))
         dr = cmd1.ExecuteReader()
 
-        Dim dr1 As String
-        Dim dr2 As String
+        Dim dataKubun As String
+        Dim makeDate As String
         Dim retValue As Boolean
         ' Column 0 is compared with dataKubun and column 1 with makeDate, so the query must return
         ' them in that order. Only the first row is read.
         If (dr.Read()) Then
-            dr1 = dr.Item(0).ToString()
-            dr2 = dr.Item(1).ToString()
+            dataKubun = dr.Item(0).ToString()
+            makeDate = dr.Item(1).ToString()
             ' makeDate is compared as text. That follows numeric order only while both sides have
             ' the same width: "0100" > "0099", but "100" < "99".
-            If (info.makeDate > dr2) Then
+            If (info.makeDate > makeDate) Then
                 retValue = True
-            ElseIf (info.makeDate = dr2) Then
-                If (info.dataKubun = dr1) Then
+            ElseIf (info.makeDate = makeDate) Then
+                If (info.dataKubun = dataKubun) Then
                     retValue = False
                 Else
                     retValue = True

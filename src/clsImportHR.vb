@@ -36,9 +36,9 @@ Friend Class clsImportHR
     Public Function Add(ByRef bBuff() As Byte) As Integer
         ' Only the parent part of the parsed record is written. Nothing else in JV_HR is stored
         ' here.
-        Dim recspec As New JVLink_Stluct.JV_HR
-        recspec.SetData(bBuff)
-        AddParent(recspec.parentInfo)
+        Dim data As New JVLink_Stluct.JV_HR
+        data.SetData(bBuff)
+        AddParent(data.parentInfo)
         ' Returns 1 for every record read, including when a newer stored record is kept and
         ' nothing is written. Database failures are not counted; they throw.
         Add = 1

@@ -71,17 +71,17 @@ Friend Class clsImportJ1
         Else
             JV_J1 = New JVLink_Stluct.JV_J1
             JV_J1.SetData(bBuff)
-            Dim ret, i As Integer
+            Dim i As Integer
             ' The arrays are walked by Length, so an empty child array writes no rows and adds
             ' nothing to the returned count.
             For i = 0 To JV_J1.childInfo1.Length - 1
-                ret = AddChild1(JV_J1.childInfo1(i))
+                AddChild1(JV_J1.childInfo1(i))
             Next
             For i = 0 To JV_J1.childInfo2.Length - 1
-                ret = AddChild2(JV_J1.childInfo2(i))
+                AddChild2(JV_J1.childInfo2(i))
             Next
             ' The header row is written after all child rows.
-            ret = AddParent(JV_J1.parentInfo)
+            AddParent(JV_J1.parentInfo)
             Return 1 + JV_J1.childInfo1.Length + JV_J1.childInfo2.Length
 
         End If
@@ -170,9 +170,7 @@ Friend Class clsImportJ1
         ' same connection, so keep the Close below on every path.
         dr = cmd01.ExecuteReader
         If dr.Read Then
-            ' Column 0 holds the registered-runner count and column 1 the stored makeDate; the
-            ' comparison only uses column 1.
-            Dim tourokuTosu As String = dr(0).ToString
+            ' Column 1 holds the stored makeDate; column 0, the data kubun, is not compared here.
             Dim makeDate As String = dr(1).ToString
             ' Plain string comparison of makeDate values, so the feed record must be strictly
             ' newer; an equal makeDate means no row is touched and Add returns 0.

@@ -46,14 +46,14 @@ Class clsImportJ2
 
 	Public Function Add(ByRef bBuff() As Byte) As Integer
 		Dim info As JVLink_Stluct.JV_J2
-		Dim cki As JVLink_Stluct.KUBUN_HEAD_JIKEI
+		Dim kubunHead As JVLink_Stluct.KUBUN_HEAD_JIKEI
 		Dim i As Integer
 
-		cki = New JVLink_Stluct.KUBUN_HEAD_JIKEI
-		cki.SetData(bBuff)
+		kubunHead = New JVLink_Stluct.KUBUN_HEAD_JIKEI
+		kubunHead.SetData(bBuff)
 		' If the stored header's makeDate is the same as or later than the incoming one, the whole
 		' record is skipped and 0 is returned. In that case no pair row is looked at.
-		If CheckUpdateNeed(cki) = False Then
+		If CheckUpdateNeed(kubunHead) = False Then
 			Add = 0
 			Exit Function
 		End If
@@ -125,7 +125,6 @@ Class clsImportJ2
 		Dim ret As Boolean
 		If dr.Read Then
 			'データが存在する場合
-			Dim h As String = dr.Item(0).ToString
 			Dim md As String = dr.Item(1).ToString
 			' Column 1 is compared with makeDate as text. Text follows numeric order only while
 			' both strings have the same width. The test is strictly greater, so an equal makeDate

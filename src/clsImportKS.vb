@@ -119,16 +119,16 @@ Friend Class clsImportKS
         'パラメータセット
         Call Me.SetInfoParentKey(cmd1, info)
         'KISYU取得
-        Dim dr As Object = cmd1.ExecuteScalar
+        Dim storedMakeDate As Object = cmd1.ExecuteScalar
         ' ExecuteScalar gives Nothing when no row matches and DBNull when the value is null. Only
         ' Nothing counts as no stored row; a stored row with a null date is replaced.
-        If dr Is Nothing Then
+        If storedMakeDate Is Nothing Then
             retValue = 0
-        ElseIf System.DBNull.Value.Equals(dr) Then
+        ElseIf System.DBNull.Value.Equals(storedMakeDate) Then
             retValue = 1
         Else
             'レコードが見つかった場合、現在の作成日付と比較
-            Dim beforeDate As String = dr
+            Dim beforeDate As String = storedMakeDate
             ' The dates are compared as plain strings, which follows date order only when both
             ' sides are digit strings of the same width. With stored "20240301" and incoming
             ' "20240315" the result is 1. Equal dates also give 1, so importing the same data
@@ -156,15 +156,15 @@ Friend Class clsImportKS
         'パラメータセット
         Call Me.SetInfoChildKey(cmd2, info)
         'KISYU_SEISEKI取得
-        Dim dr As Object = cmd2.ExecuteScalar
+        Dim storedMakeDate As Object = cmd2.ExecuteScalar
         ' As in the parent check, Nothing leads to a plain insert and DBNull to a replace.
-        If dr Is Nothing Then
+        If storedMakeDate Is Nothing Then
             retValue = 0
-        ElseIf System.DBNull.Value.Equals(dr) Then
+        ElseIf System.DBNull.Value.Equals(storedMakeDate) Then
             retValue = 1
         Else
             'レコードが見つかった場合、現在の作成日付と比較
-            Dim beforeDate As String = dr
+            Dim beforeDate As String = storedMakeDate
             ' This is the same rule as for the parent: an equal or later incoming date means the
             ' row is replaced.
             If beforeDate <= info.makeDate Then

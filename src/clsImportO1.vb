@@ -59,16 +59,16 @@ Friend Class clsImportO1
     End Sub
 
     Public Function Add(ByRef bBuff() As Byte) As Integer
-        Dim retValue As Integer = 0
+        Dim childCount As Integer = 0
 
         Dim j As Integer
-        Dim uh As JVLink_Stluct.KUBUN_HEAD = New JVLink_Stluct.KUBUN_HEAD
+        Dim kubunHead As JVLink_Stluct.KUBUN_HEAD = New JVLink_Stluct.KUBUN_HEAD
         Dim info As JVLink_Stluct.JV_O1
 
-        uh.SetData(bBuff)
+        kubunHead.SetData(bBuff)
         ' The header read from the same buffer decides whether anything is written; when it says
         ' no, no row for this race is touched and 0 is returned.
-        If Not CheckUpdateNeed(uh) Then
+        If Not CheckUpdateNeed(kubunHead) Then
             Return 0
         End If
 
@@ -78,19 +78,19 @@ Friend Class clsImportO1
         ' or skipped as older.
         For j = 0 To info.childInfo1.Length - 1
             AddChild1(info.childInfo1(j))
-            retValue += 1
+            childCount += 1
         Next
 
         For j = 0 To info.childInfo2.Length - 1
             AddChild2(info.childInfo2(j))
-            retValue += 1
+            childCount += 1
         Next
 
         AddParent(info.parentInfo)
 
         ' Header plus all children, e.g. 3 win/place entries and 2 bracket entries give 1 + 3 + 2
         ' = 6.
-        Return 1 + retValue
+        Return 1 + childCount
     End Function
 
     Public Function AddParent(ByRef info As JVLink_Stluct.ODDS_TANPUKUWAKU_HEAD) As Boolean
@@ -144,7 +144,7 @@ Friend Class clsImportO1
 
     Private Function CheckUpdateNeed(ByRef info As JVLink_Stluct.KUBUN_HEAD) As Boolean
         Dim result As Boolean
-        Dim votingKbn As String
+        Dim dataKubun As String
         Dim makeDate As String
 
         cmd01.Parameters.Clear()
@@ -162,7 +162,7 @@ Friend Class clsImportO1
         If dr.Read() = True Then
             ' Column 0 must be the stored data kubun and column 1 the stored make date; the select
             ' from getKubunSql has to return them in that order.
-            votingKbn = dr.Item(0).ToString
+            dataKubun = dr.Item(0).ToString
             makeDate = dr.Item(1).ToString
 
             'MAKE_DATEがDBより新しい
@@ -174,7 +174,7 @@ Friend Class clsImportO1
                 If info.dataKubun = "1" Then
                     result = True
                     '通常データであり第1版以外
-                ElseIf info.dataKubun = votingKbn Then
+                ElseIf info.dataKubun = dataKubun Then
                     result = False
                     '速報データ、中止連絡データ
                 Else

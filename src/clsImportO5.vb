@@ -90,17 +90,17 @@ Class clsImportO5
 	Public Function AddParent(ByRef info As JVLink_Stluct.ODDS_SANREN_HEAD) As Boolean
 
 		Dim ret As Boolean = False
-		Dim per As Integer
+		Dim existCode As Integer
 
-		per = CheckExistParent(info)
+		existCode = CheckExistParent(info)
 
 		'決定なし(新規)
-		If per = 0 Then
+		If existCode = 0 Then
 			InsertDBParent(info)
 			ret = True
 
 			'決定あり（最新）によりアップデート
-		ElseIf per = 1 Then
+		ElseIf existCode = 1 Then
 			UpdateDBParent(info)
 			ret = True
 
@@ -120,17 +120,17 @@ Class clsImportO5
 	Public Function AddChild(ByRef info As JVLink_Stluct.ODDS_SANREN) As Boolean
 
 		Dim ret As Boolean = False
-		Dim per As Integer
+		Dim existCode As Integer
 
-		per = CheckExistChild(info)
+		existCode = CheckExistChild(info)
 
 		'決定なし(新規)
-		If per = 0 Then
+		If existCode = 0 Then
 			InsertDBChild(info)
 			ret = True
 
 			'決定あり（最新）によりアップデート
-		ElseIf per = 1 Then
+		ElseIf existCode = 1 Then
 			UpdateDBChild(info)
 			ret = True
 

@@ -87,14 +87,14 @@ Class clsImportO6
     Public Function AddParent(ByRef info As JVLink_Stluct.ODDS_SANRENTAN_HEAD) As Boolean
         Dim ret As Boolean = False
 
-        Dim modeExistRA As Integer
-        modeExistRA = CheckExistParent(info)
+        Dim existCode As Integer
+        existCode = CheckExistParent(info)
         ' 0 inserts, 1 deletes and re-inserts, and 2 leaves the newer stored row as it is and
         ' returns False.
-        If modeExistRA = 0 Then
+        If existCode = 0 Then
             InsertDBParent(info)
             ret = True
-        ElseIf modeExistRA = 1 Then
+        ElseIf existCode = 1 Then
             UpdateDBParent(info)
             ret = True
         Else
@@ -111,14 +111,14 @@ Class clsImportO6
     Public Function AddChild(ByRef info As JVLink_Stluct.ODDS_SANRENTAN) As Boolean
         Dim ret As Boolean = False
 
-        Dim modeExistRA As Integer
-        modeExistRA = CheckExistChild(info)
+        Dim existCode As Integer
+        existCode = CheckExistChild(info)
         ' 0 inserts, 1 deletes and re-inserts, and 2 leaves the newer stored row as it is and
         ' returns False.
-        If modeExistRA = 0 Then
+        If existCode = 0 Then
             InsertDBChild(info)
             ret = True
-        ElseIf modeExistRA = 1 Then
+        ElseIf existCode = 1 Then
             UpdateDBChild(info)
             ret = True
         Else

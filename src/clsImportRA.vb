@@ -94,7 +94,7 @@ Class clsImportRA
         ' Results: 0 no stored row, 1 stored date equal or earlier, 2 stored date later. An equal
         ' date gives 1, so importing the same record again replaces the row instead of skipping
         ' it.
-        Dim sFileDate As String
+        Dim storedMakeDate As String
         ' Holds the ExecuteScalar result. It is Nothing when no row matches and DBNull when the
         ' selected value is null; the first is no stored row, the second a stored row to replace.
         Dim tmp As Object
@@ -114,9 +114,9 @@ Class clsImportRA
             ' The check below compares strings, not numbers. It follows numeric order only while
             ' both sides are digit strings of equal length, as with the LEN_8 date: "0099" sorts
             ' before "0100", but "99" would sort after "100".
-            sFileDate = CStr(tmp)
+            storedMakeDate = CStr(tmp)
             'データは取得できたので比較
-            If sFileDate <= info.makeDate Then
+            If storedMakeDate <= info.makeDate Then
                 CheckExistParent = 1
             Else
                 CheckExistParent = 2

@@ -84,7 +84,7 @@ Class clsImportRC
     Private Function CheckExistParent(ByRef info As JVLink_Stluct.RECORD) As Integer
         ' Results: 0 no stored row, 1 stored date equal or earlier, 2 stored date later. An equal
         ' date replaces the row.
-        Dim sFileDate As String
+        Dim storedMakeDate As String
         ' Nothing (no matching row) means no stored row; DBNull (null value), a row to replace.
         Dim tmp As Object
         'とりあえずコマンドのパラメータを初期化
@@ -102,9 +102,9 @@ Class clsImportRC
         Else
             ' The check below compares strings. It gives date order only while both sides are
             ' equal-length digit strings.
-            sFileDate = CStr(tmp)
+            storedMakeDate = CStr(tmp)
             'データは取得できたので比較
-            If sFileDate <= info.makeDate Then
+            If storedMakeDate <= info.makeDate Then
                 CheckExistParent = 1
             Else
                 CheckExistParent = 2

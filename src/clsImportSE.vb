@@ -82,7 +82,6 @@ Class clsImportSE
     End Function
     Public Function InsertDBParent(ByRef info As JVLink_Stluct.UMA_RACE) As Boolean
         '該当データが登録されてないのでINSERTかける
-        Dim ret As Boolean
         ' The insert must affect exactly one row. Any other count throws EveryDbException.
         cmd2.Parameters.Clear()
         Call SetInfoParent(cmd2, info)
@@ -93,7 +92,6 @@ Class clsImportSE
         End If
     End Function
     Public Function UpdateDBParent(ByRef info As JVLink_Stluct.UMA_RACE) As Boolean
-        Dim ret As Boolean
         'データ削除
         cmd3.Parameters.Clear()
         ' Replacement is a delete by key followed by a full insert, so every column takes the new

@@ -78,7 +78,6 @@ Class clsImportSK
     End Function
     Public Function InsertDBParent(ByRef info As JVLink_Stluct.SANKU) As Boolean
         '該当データが登録されてないのでINSERTかける
-        Dim ret As Boolean
         cmd2.Parameters.Clear()
         Call SetInfoParent(cmd2, info)
         Dim ret2 As Integer = cmd2.ExecuteNonQuery()
@@ -89,7 +88,6 @@ Class clsImportSK
         End If
     End Function
     Public Function UpdateDBParent(ByRef info As JVLink_Stluct.SANKU) As Boolean
-        Dim ret As Boolean
         'データ削除
         cmd3.Parameters.Clear()
         ' The delete must remove exactly one row before the full record is re-inserted. Otherwise

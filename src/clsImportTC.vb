@@ -76,7 +76,6 @@ Class clsImportTC
     End Function
     Public Function InsertDBParent(ByRef info As JVLink_Stluct.HASSOU_JIKOKU_CHANGE) As Boolean
         '該当データが登録されてないのでINSERTかける
-        Dim ret As Boolean
         cmd2.Parameters.Clear()
         Call SetInfoParent(cmd2, info)
         Dim ret2 As Integer = cmd2.ExecuteNonQuery()
@@ -87,7 +86,6 @@ Class clsImportTC
         End If
     End Function
     Public Function UpdateDBParent(ByRef info As JVLink_Stluct.HASSOU_JIKOKU_CHANGE) As Boolean
-        Dim ret As Boolean
         'データ削除
         cmd3.Parameters.Clear()
         ' The delete must remove exactly one row, else it throws before the insert. The full

@@ -101,7 +101,7 @@ Class clsImportTK
         ' makeDate is compared as a string, character by character. For equal-width digit strings
         ' this matches numeric order, e.g. "20240105" <= "20240110" is True. An equal date also
         ' counts as replaceable, so reimporting the same data rewrites the row.
-        If CStr(data) <= info.makeDate Then
+        If data <= info.makeDate Then
             Return 1
         Else
             Return 2
@@ -122,7 +122,7 @@ Class clsImportTK
             Return 1
         End If
         Dim data As String = CStr(obj)
-        If CStr(data) <= info.makeDate Then
+        If data <= info.makeDate Then
             Return 1
         Else
             Return 2
