@@ -131,7 +131,7 @@ Module JVLink_Stluct
 
     End Structure
 
-    ' RCAE(出走馬除く) レースデータ
+    ' RACE(出走馬除く) レースデータ
     Public Structure RACE
         ''' <summary>
         ''' Layout of the 1270-byte race record without runners. Each single-valued Before field

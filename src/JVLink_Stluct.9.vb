@@ -91,7 +91,7 @@ Partial Module JVLink_Stluct
             dMTime17 = MidB2S(bBuff, start + 273, 5) '274 - 278 対ＩＤＭ基準タイム
             dMGosaP17 = MidB2S(bBuff, start + 278, 4) '279 - 282 ＩＤＭ +誤差
             dMGosaM17 = MidB2S(bBuff, start + 282, 4) '283 - 286 ＩＤＭ −誤差
-            ' The last block ends at start + 301, which is the full record length checked above.
+            ' The last block ends at start + 301.
             umaban18 = MidB2S(bBuff, start + 286, 2) '287 - 288 馬番
             dMTime18 = MidB2S(bBuff, start + 288, 5) '289 - 293 対ＩＤＭ基準タイム
             dMGosaP18 = MidB2S(bBuff, start + 293, 4) '294 - 297 ＩＤＭ +誤差

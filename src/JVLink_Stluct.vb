@@ -1,6 +1,5 @@
 Partial Module JVLink_Stluct
     Private byteData As Byte()
-    Private jisStr As String
     Private workStr As String
 
     ''' <summary>
@@ -342,7 +341,7 @@ Partial Module JVLink_Stluct
         End Sub
 
         Sub SetData(ByRef bBuff() As Byte)
-            Dim j, k As Integer
+            Dim j As Integer
             Dim a, b, c As Integer
             Dim seCnt As Integer
             Dim arr As New ArrayList
@@ -357,7 +356,6 @@ Partial Module JVLink_Stluct
             '子情報（HYOSU_SANRENTAN) のセット
             seCnt = Integer.Parse(parentInfo.torokuTosu)
             j = 0
-            k = 0
             ' The same slot order as the 3連単 odds: 4896 slots of distinct ordered triples, with j
             ' counting only slots that exist. Slot j sits at 50 + j * 21.
             For a = 1 To 18
@@ -374,7 +372,6 @@ Partial Module JVLink_Stluct
                         rec.SetData(bBuff, (StartByte + j * ByteSize), parentInfo)
                         If rec.hyo.Equals("") = False Then
                             arr.Add(rec) '登録
-                            k = k + 1
                         End If
                         j = j + 1
                     Next c
@@ -421,8 +418,8 @@ Partial Module JVLink_Stluct
             seCnt = Integer.Parse(parentInfo.torokuTosu)
             ' These sizes are overwritten by the ToArray assignments below. The final lengths are
             ' the counts of non-blank entries.
-            ReDim childInfo1(27) '0オリジン＋取消・同着2頭分
-            ReDim childInfo2(35) '0オリジン＋取消・同着2頭分
+            ReDim childInfo1(InfoCnt1) '0オリジン＋取消・同着2頭分
+            ReDim childInfo2(InfoCnt2) '0オリジン＋取消・同着2頭分
 
             For i = 0 To seCnt - 1 Step 1
                 rec1 = New ODDS_TANPUKU
@@ -655,7 +652,7 @@ Partial Module JVLink_Stluct
             seCnt = Integer.Parse(parentInfo.torokuTosu)
             ' Overwritten by the ToArray assignment below; the final length is the number of
             ' non-blank odds.
-            ReDim childInfo(815)
+            ReDim childInfo(InfoCnt)
 
             i = 0
             ' Unordered triples a < b < c give C(18,3) = 816 slots, indexes 0-815. (1,2,3)=0,
@@ -711,7 +708,7 @@ Partial Module JVLink_Stluct
             parentInfo.SetData(bBuff, 0)
 
             '子情報（ODDS_SANRENTAN) のセット
-            ReDim childInfo(4895)
+            ReDim childInfo(InfoCnt)
             seCnt = Integer.Parse(parentInfo.torokuTosu)
 
             i = 0
@@ -772,10 +769,10 @@ Partial Module JVLink_Stluct
             parentInfo.SetData(bBuff, 0)
 
             '子情報（KISYU_SEISEKI) のセット
-            ReDim childInfo(2)
+            ReDim childInfo(InfoCnt)
             ' Always exactly three 1052-byte blocks from byte 1015 (InfoCnt is the upper index 2).
             ' They are stored even when blank.
-            For i = 0 To 2
+            For i = 0 To InfoCnt
                 childInfo(i) = New KISYU_SEISEKI
                 childInfo(i).SetData(bBuff, (StartByte + i * ByteSize), parentInfo, i)
             Next i
@@ -800,9 +797,9 @@ Partial Module JVLink_Stluct
             parentInfo.SetData(bBuff, 0)
 
             '子情報（CHOKYO_SEISEKI) のセット
-            ReDim childInfo(2)
+            ReDim childInfo(InfoCnt)
             ' Always three 1052-byte blocks from byte 704, stored with their index.
-            For i = 0 To 2
+            For i = 0 To InfoCnt
                 childInfo(i) = New CHOKYO_SEISEKI
                 childInfo(i).SetData(bBuff, (StartByte + i * ByteSize), parentInfo, i)
             Next i
@@ -1025,8 +1022,8 @@ Partial Module JVLink_Stluct
             '子情報（JODDS_TANPUKU) のセット
             seCnt = Integer.Parse(parentInfo.torokuTosu)
             ' Overwritten by the ToArray assignments below.
-            ReDim childInfo1(27) '0オリジン＋取消・同着2頭分
-            ReDim childInfo2(35) '0オリジン＋取消・同着2頭分
+            ReDim childInfo1(InfoCnt1) '0オリジン＋取消・同着2頭分
+            ReDim childInfo2(InfoCnt2) '0オリジン＋取消・同着2頭分
 
             For i = 0 To seCnt - 1 Step 1
                 rec1 = New JODDS_TANPUKU
