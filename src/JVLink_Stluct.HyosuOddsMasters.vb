@@ -723,7 +723,7 @@ Partial Module JVLink_Stluct
         End Sub
     End Structure
 
-    '騎手マスタ 成績情報 (SetData is in JVLink_Stluct.6.vb)
+    '騎手マスタ 成績情報 (SetData is in JVLink_Stluct.KisyuChokyo.vb)
     Partial Public Structure KISYU_SEISEKI
         Public makeDate As String 'データ作成年月日 (from KISYU)
         Public kisyuCode As String '騎手コード (from KISYU)
