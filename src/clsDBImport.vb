@@ -48,35 +48,30 @@ Class clsDBImport
         Dim schemaColumn As DataColumn
         Dim connection As Object
 
-        Try
-            Dim tableNames() As String = clsDBBuilder.tableName
-            Dim cellTexts As ArrayList = New ArrayList
-            connection = gCon
-            ' Called through an Object variable because IDbConnection has no GetSchema; the call
-            ' is resolved at run time against the concrete connection.
-            schema = connection.GetSchema("Tables")
+        Dim tableNames() As String = clsDBBuilder.tableName
+        Dim cellTexts As ArrayList = New ArrayList
+        connection = gCon
+        ' Called through an Object variable because IDbConnection has no GetSchema; the call
+        ' is resolved at run time against the concrete connection.
+        schema = connection.GetSchema("Tables")
 
-            ' Every cell of every schema row is collected in upper case, not only the name column.
-            ' A table counts as present if its name appears in any column, and the names in
-            ' clsDBBuilder.tableName must be upper case for Contains to match.
-            For Each schemaRow In schema.Rows
-                For Each schemaColumn In schema.Columns
-                    cellTexts.Add(schemaRow.Item(schemaColumn).ToString.ToUpper)
-                Next
+        ' Every cell of every schema row is collected in upper case, not only the name column.
+        ' A table counts as present if its name appears in any column, and the names in
+        ' clsDBBuilder.tableName must be upper case for Contains to match.
+        For Each schemaRow In schema.Rows
+            For Each schemaColumn In schema.Columns
+                cellTexts.Add(schemaRow.Item(schemaColumn).ToString.ToUpper)
             Next
+        Next
 
-            ' Returns the first missing name in clsDBBuilder.tableName order. Nothing means all
-            ' tables exist; a failure while reading the schema is passed on to the caller.
-            For Each tableName As String In tableNames
-                If Not cellTexts.Contains(tableName) Then
-                    ret = tableName
-                    Exit For
-                End If
-            Next
-
-        Catch ex As Exception
-            Throw
-        End Try
+        ' Returns the first missing name in clsDBBuilder.tableName order. Nothing means all
+        ' tables exist; a failure while reading the schema is passed on to the caller.
+        For Each tableName As String In tableNames
+            If Not cellTexts.Contains(tableName) Then
+                ret = tableName
+                Exit For
+            End If
+        Next
 
         Return ret
     End Function
