@@ -35,13 +35,16 @@ Partial Class frmDataImport
 
     ''' <summary>
     ''' Runs the text in SqlBox and adds rows to the grid one at a time, until the row limit is
-    ''' reached or Stop is clicked. The buttons are restored in Finally, so an error leaves the form
-    ''' usable again.
+    ''' reached or Stop is clicked. The buttons are restored, and the reader, command and connection
+    ''' disposed, in Finally, so an error leaves the form usable again.
     ''' </summary>
     Private Sub sqlExecuteReader()
         Dim sqlMax As Integer = numSqlMax.Value
 
         Dim sqlBoxStr As String = SqlBox.Text
+        Dim con As IDbConnection = Nothing
+        Dim command As IDbCommand = Nothing
+        Dim reader As IDataReader = Nothing
         Try
             btnSqlGo.Enabled = False
             btnResultClear.Enabled = False
@@ -51,14 +54,14 @@ Partial Class frmDataImport
             ' blocks.
             Application.DoEvents()
 
-            Dim con As IDbConnection = EveryDbConnection.create(True)
+            con = EveryDbConnection.create(True)
 
             con.Open()
 
-            Dim command As IDbCommand = con.CreateCommand()
+            command = con.CreateCommand()
             command.CommandText = sqlBoxStr
 
-            Dim reader As IDataReader = command.ExecuteReader()
+            reader = command.ExecuteReader()
 
             ' FieldCount is 0 for a statement with no result set, and only a non-zero count builds
             ' columns. Columns are appended to what the grid already holds, so the grid must be
@@ -106,6 +109,9 @@ Partial Class frmDataImport
             ' Resetting the flag here keeps a Stop click from one run from ending the next run at
             ' its first row.
             bSqlStopFlg = False
+            If reader IsNot Nothing Then reader.Dispose()
+            If command IsNot Nothing Then command.Dispose()
+            If con IsNot Nothing Then con.Dispose()
         End Try
     End Sub
 
@@ -119,6 +125,9 @@ Partial Class frmDataImport
         Dim tableName As String = selectedNode.Name
         Dim sql = "Select * from " & tableName
 
+        Dim con As IDbConnection = Nothing
+        Dim command As IDbCommand = Nothing
+        Dim reader As IDataReader = Nothing
         Try
             btnSqlGo.Enabled = False
             btnResultClear.Enabled = False
@@ -126,13 +135,13 @@ Partial Class frmDataImport
             sqlConsole.Text = "SQL文を実行中…"
             Application.DoEvents()
 
-            Dim con As IDbConnection = EveryDbConnection.create(True)
+            con = EveryDbConnection.create(True)
             con.Open()
 
-            Dim command As IDbCommand = con.CreateCommand()
+            command = con.CreateCommand()
             command.CommandText = sql
 
-            Dim reader As IDataReader = command.ExecuteReader()
+            reader = command.ExecuteReader()
 
             If reader.FieldCount Then
 
@@ -173,6 +182,9 @@ Partial Class frmDataImport
             btnResultClear.Enabled = True
             btnSqlStop.Enabled = False
             bSqlStopFlg = False
+            If reader IsNot Nothing Then reader.Dispose()
+            If command IsNot Nothing Then command.Dispose()
+            If con IsNot Nothing Then con.Dispose()
         End Try
     End Sub
 

@@ -41,10 +41,22 @@ Public Class MainWindowTests
                 form.numSqlMax.Value = 100
                 form.SqlBox.Text = "SELECT generate_series(1, 150) AS n"
 
-                form.btnSqlGo.PerformClick()
+                Using con As IDbConnection = TestDb.Open()
+                    form.btnSqlGo.PerformClick()
 
-                Assert.Equal(100, form.SqlGridView.Rows.Count)
-                Assert.Equal(100, clsSettingManage.getSqlMaxRow())
+                    Assert.Equal(100, form.SqlGridView.Rows.Count)
+                    Assert.Equal(100, clsSettingManage.getSqlMaxRow())
+
+                    ' A run gives its connection back, so the next runs, of the box and of a
+                    ' whole table, open no new one.
+                    Const backends As String = "SELECT count(*) FROM pg_stat_activity WHERE datname = 'everydb_test'"
+                    Dim afterFirstRun As Object = TestDb.Scalar(con, backends)
+                    form.btnSqlGo.PerformClick()
+                    form.treeViewSql.SelectedNode = form.treeViewSql.Nodes(0).Nodes("RACE")
+                    form.ToolStripMenuItem3.PerformClick()
+                    form.ToolStripMenuItem3.PerformClick()
+                    Assert.Equal(afterFirstRun, TestDb.Scalar(con, backends))
+                End Using
                 form.Hide()
             End Using
         Finally
